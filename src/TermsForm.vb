@@ -1,0 +1,31 @@
+Public Class TermsForm
+
+    Private Sub TermsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        Dim mCrLf As String
+        mCrLf = vbCrLf
+
+        mCrLf = mCrLf & "　■ ご利用規約 ■" & vbCrLf & vbCrLf
+        mCrLf = mCrLf & "　　・本プログラムは、設定推測のトレーニング・研究を行うためのものです。" & vbCrLf & vbCrLf
+        mCrLf = mCrLf & "　　・本プログラムは、実戦での設定推測を行うものではありません。" & vbCrLf & vbCrLf
+        mCrLf = mCrLf & "　　・本プログラムの利用について、作者はいかなる責任も負いません。" & vbCrLf & vbCrLf
+        TermsTextBox.Text = mCrLf
+
+    End Sub
+
+    Private Sub AcceptButton_Click(ByVal sender As System.Object, _
+                              ByVal e As System.EventArgs) Handles AcceptButton.Click
+        ' The choice is stored before closing so the caller can read it once the dialog ends.
+        ' Closing from the title bar sets neither value, so fiRegist keeps its previous state.
+        fiRegist = True
+        Me.Close()
+    End Sub
+
+    Private Sub DeclineButton_Click(ByVal sender As System.Object, _
+                              ByVal e As System.EventArgs) Handles DeclineButton.Click
+        fiRegist = False
+        Me.Close()
+    End Sub
+
+
+End Class
