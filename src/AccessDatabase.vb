@@ -128,4 +128,24 @@ Public Class AccessDatabase
 
     End Function
 
+    ''' <summary>
+    ''' Runs SQL that returns no rows and gives the number of rows it changed.
+    ''' </summary>
+    Public Function ExecuteNonQuery(ByVal strSQL As String) As Integer
+        Try
+            objDBCon.Open()
+            objDBCmd.Connection = objDBCon
+            objDBCmd.CommandText = strSQL
+            objDBCmd.CommandType = CommandType.Text
+            ExecuteNonQuery = objDBCmd.ExecuteNonQuery()
+        Catch ex As OleDbException
+            '** you can set your own error code with a > 65536
+            '** the default is the HRESULT from OLEDB
+            Err.Raise(ex.ErrorCode, ex.Source, ex.ToString)
+        Finally
+            objDBCon.Close()
+        End Try
+
+    End Function
+
 End Class

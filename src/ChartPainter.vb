@@ -20,7 +20,7 @@ Public Class ChartPainter
     Public Sub DrawAmplitudeChart(ByVal isHideGrid As Boolean)
         Try
             ' While stopped, the method jumps to the end and draws nothing.
-            If AppState.llead_stop Then GoTo nextStep
+            If AppState.QuietMode Then GoTo nextStep
 
             Dim x0 As Integer
             Dim x_max As Integer
@@ -75,18 +75,18 @@ Public Class ChartPainter
             End If
 
             ' 10000 samples span x_max pixels. For example, 5000 samples give tleft 240.
-            tleft = CInt(AppState.llead_tleft * x_max / 10000)
+            tleft = CInt(AppState.GameNo * x_max / 10000)
             If tleft > x_max Then tleft = x_max
 
             ' At most 10000 samples are read. Beyond that the chart stays full.
-            last_plot = AppState.llead_tleft
+            last_plot = AppState.GameNo
             If last_plot > 10000 Then last_plot = 10000
 
             'find point y
             For iline = 1 To last_plot
                 ' About 21 samples share each column and the last one written wins. 8000 units map
                 ' to half the range (100 px), so 4000 becomes 50 px.
-                vline(CInt(iline * x_max / 10000)) = CInt(AppState.LeadVal(iline) * (y_range / 2 / 8000))
+                vline(CInt(iline * x_max / 10000)) = CInt(AppState.MedalHistory(iline) * (y_range / 2 / 8000))
             Next
 
             'over range
@@ -114,10 +114,10 @@ nextStep:
     ''' </summary>
     Public Sub DrawStatusGrid()
         Try
-            If (AppState.llead_stop = True) Then Exit Sub
+            If (AppState.QuietMode = True) Then Exit Sub
 
             ' Skips the redraw while the sample count is between 10000 and samplerate.
-            If AppState.llead_tleft > 10000 And AppState.llead_tleft < AppState.samplerate Then
+            If AppState.GameNo > 10000 And AppState.GameNo < AppState.TargetGames Then
                 Exit Sub
             End If
 
@@ -155,7 +155,7 @@ nextStep:
             ' After the loop ipulse is 40, so this draws the bottom border at y0 + 400.
             g.DrawLine(blue_pen, x0, CInt(y0 + ipulse * height / 40), x0 + y_range, CInt(y0 + ipulse * height / 40))
 
-            length_plot = AppState.iPulse.Count - 1
+            length_plot = AppState.BonusHistory.Count - 1
             ' Only the first 40 pulses fit the grid.
             If length_plot > 39 Then length_plot = 39
 
@@ -163,7 +163,7 @@ nextStep:
                 first_plot = 0
                 ' Only "BIG" (red) and "REG" (green) get a marker. Any other value leaves column 0
                 ' as it was.
-                Select Case AppState.iPulse.Item(ipulse)
+                Select Case AppState.BonusHistory.Item(ipulse)
                 Case "BIG"
                     g.FillRectangle(Brushes.Red, New Rectangle(x0 + first_plot * 10 + 2, CInt(y0 + ipulse * height / 40) + 2, 8, 6))
                 Case "REG"
@@ -172,13 +172,13 @@ nextStep:
 
                 ' Draws iBitCount + 1 boxes starting at column 1. For example, a count of 3 fills
                 ' columns 1 to 4.
-                For first_plot = 1 To AppState.iBitCount.Item(ipulse) + 1
+                For first_plot = 1 To AppState.BonusIntervals.Item(ipulse) + 1
                     g.FillRectangle(Brushes.Black, New Rectangle(x0 + first_plot * 10 + 6, CInt(y0 + ipulse * height / 40) + 2, 8, 6))
                 Next
 
                 ' Repaints the remaining columns up to 13 in gray, erasing boxes left by a longer
                 ' earlier row. When the count is 12 or more, this loop does nothing.
-                For first_plot = AppState.iBitCount.Item(ipulse) + 2 To 13
+                For first_plot = AppState.BonusIntervals.Item(ipulse) + 2 To 13
                     g.FillRectangle(bg, New Rectangle(x0 + first_plot * 10 + 6, CInt(y0 + ipulse * height / 40) + 2, 8, 6))
                 Next
             Next

@@ -79,8 +79,8 @@ Public Class MainForm
             WinFog1UC.ShowDialog(Me)
             If AppState.TermsAccepted = False Then
                 ' Close does not end this handler, so the rest of the setup still runs before
-                ' the form closes.
-                Me.Close()
+                ' the form closes. It is posted: closing while Load runs leaves the window half made.
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             End If
             ' Every chart redraw goes through this painter, so it must exist before the first
             ' dispPin or Paint that draws.
@@ -95,7 +95,7 @@ Public Class MainForm
                 Randomize(123)
             End If
 
-            AppState.Engine.LoadData(".\data\JugEX.dat")
+            AppState.Engine.LoadFile(".\data\JugEX.dat")
             '----- 乱数初期化
             Randomize()
             ' Base seed from 0 to 9999. DsimuRoop adds PlayNo to it, so each play number
@@ -280,7 +280,7 @@ Public Class MainForm
                 AppState.Medals -= 3
 
                 '----- 1G分の処理
-                AppState.Engine.Spin(AppState.GameNo, DhitYaku, DhasuYaku, gotwPoint)
+                AppState.Engine.RecordSpin(AppState.GameNo, DhitYaku, DhasuYaku, gotwPoint)
 
                 If DhitYaku <> "X" Then AppState.Medals = AppState.Medals + gotwPoint
 
@@ -321,16 +321,16 @@ Public Class MainForm
                     ' DEME row layout: play, setting, type, game, games since bonus, roles,
                     ' payout, medals, the four role, flag and bonus counts, then two monitor
                     ' probabilities and a zero.
-                    Dim sql1 As String = "INSERT INTO DEME VALUES (" & AppState.PlayNo & ",'" & AppState.Engine.Setting & "','" & AppState.Engine.SimulationType & "', " & _
+                    Dim sql1 As String = "INSERT INTO DEME VALUES (" & AppState.PlayNo & ",'" & AppState.Engine.CurrentConfig & "','" & AppState.Engine.Title & "', " & _
                     AppState.GameNo & "," & AppState.GameNo - AppState.LastBonusGame & ",'" & DhitYaku & "','" & DhasuYaku & "'," & gotwPoint & "," & AppState.Medals & ","
 
-                    sql1 = sql1 & AppState.Engine.RoleCounts(0) & "," & AppState.Engine.RoleCounts(1) & "," & AppState.Engine.RoleCounts(2) & "," & AppState.Engine.RoleCounts(3) & "," & AppState.BonusGameCount & ","
+                    sql1 = sql1 & AppState.Engine.MachineHits(0) & "," & AppState.Engine.MachineHits(1) & "," & AppState.Engine.MachineHits(2) & "," & AppState.Engine.MachineHits(3) & "," & AppState.BonusGameCount & ","
 
-                    sql1 = sql1 & AppState.Engine.FlagCounts(0) & "," & AppState.Engine.FlagCounts(1) & _
-                    "," & AppState.Engine.FlagCounts(2) & "," & AppState.Engine.FlagCounts(3) & ","
+                    sql1 = sql1 & AppState.Engine.MachineBonusHits(0) & "," & AppState.Engine.MachineBonusHits(1) & _
+                    "," & AppState.Engine.MachineBonusHits(2) & "," & AppState.Engine.MachineBonusHits(3) & ","
 
-                    sql1 = sql1 & AppState.Engine.BonusCounts(0) & "," & AppState.Engine.BonusCounts(1) & _
-                    "," & AppState.Engine.BonusCounts(2) & "," & AppState.Engine.BonusCounts(3) & ","
+                    sql1 = sql1 & AppState.Engine.ConfigHits(0) & "," & AppState.Engine.ConfigHits(1) & _
+                    "," & AppState.Engine.ConfigHits(2) & "," & AppState.Engine.ConfigHits(3) & ","
 
                     sql1 = sql1 + (setprib & "," & setPointb & "," & setZero & ")")
 
@@ -399,7 +399,7 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Plays one bonus until the payout collected in it exceeds GetBonusLimit. gamesu is the
+    ''' Plays one bonus until the payout collected in it exceeds GetPrizeValue. gamesu is the
     ''' medal cost of each bonus game.
     ''' </summary>
     Public Sub RunBonusSequence(ByVal DhasuYaku As String, ByVal gamesu As Integer)     'ボーナス消化
@@ -422,20 +422,20 @@ Public Class MainForm
             End If
 
             '----- 得点処理
-            AppState.Engine.GameState = "B"
+            AppState.Engine.CurrentPlayer = "B"
             Dbll = 0
             Dberrys = 0
 
             ' The loop exits only when the total is strictly greater than this. A payout that
             ' lands exactly on the limit plays one more game.
-            Dgames = AppState.Engine.GetBonusLimit(DhasuYaku)
+            Dgames = AppState.Engine.GetPrizeValue(DhasuYaku)
 
             Do
                 AppState.Medals -= gamesu
 
                 ' Bonus spins are numbered by BonusGameCount, a counter across all bonuses,
                 ' not by GameNo.
-                AppState.Engine.Spin(AppState.BonusGameCount, DhitYaku, DhasuYaku, gotwPoint)
+                AppState.Engine.RecordSpin(AppState.BonusGameCount, DhitYaku, DhasuYaku, gotwPoint)
 
                 If AppState.Medals < 0 Then
                     ' The log shows the balance before this spin's payout, which is added
@@ -485,7 +485,7 @@ Public Class MainForm
 
 
             ' The engine is returned to normal play only here, after the loop ends.
-            AppState.Engine.GameState = "N"
+            AppState.Engine.CurrentPlayer = "N"
 
         Catch Dyoriget6ex As Exception
             DExceptionWrite(Dyoriget6ex)
@@ -541,16 +541,16 @@ Public Class MainForm
             If dispFlag Then
                 GameNumberBox.Text = CStr(AppState.GameNo)
                 MedalBox.Text = CStr(AppState.Medals)
-                BigCountBox.Text = CStr(AppState.Engine.BonusCounts(0))
-                RegCountBox.Text = CStr(AppState.Engine.BonusCounts(1))
+                BigCountBox.Text = CStr(AppState.Engine.ConfigHits(0))
+                RegCountBox.Text = CStr(AppState.Engine.ConfigHits(1))
                 ' A zero count makes the division give infinity or NaN instead of throwing.
                 ' dConv blanks the text those format to.
-                BigRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.BonusCounts(0) * 1.0, "0.0"))
-                RegRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.BonusCounts(1) * 1.0, "0.0"))
-                GrapeCountBox.Text = CStr(AppState.Engine.RoleCounts(1))
-                CherryCountBox.Text = CStr(AppState.Engine.RoleCounts(2))
-                GrapeRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.RoleCounts(1) * 1.0, "0.00"))
-                CherryRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.RoleCounts(2) * 1.0, "0.00"))
+                BigRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.ConfigHits(0) * 1.0, "0.0"))
+                RegRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.ConfigHits(1) * 1.0, "0.0"))
+                GrapeCountBox.Text = CStr(AppState.Engine.MachineHits(1))
+                CherryCountBox.Text = CStr(AppState.Engine.MachineHits(2))
+                GrapeRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.MachineHits(1) * 1.0, "0.00"))
+                CherryRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.MachineHits(2) * 1.0, "0.00"))
                 ' Payout rate in percent of medals bet. 1000 games at +150 medals gives (3000
                 ' + 150) * 100 / 3000 = 105.00.
                 RateTextBox.Text = Format((AppState.GameNo * 3.0 + AppState.Medals) * 100.0 / (AppState.GameNo * 3.0), "0.00")
@@ -671,7 +671,7 @@ Public Class MainForm
 
         Try
             Select Case str
-                Case "+∞", "NaN (非数値)"
+                Case "+∞", "NaN (非数値)", Globalization.NumberFormatInfo.CurrentInfo.PositiveInfinitySymbol, Globalization.NumberFormatInfo.CurrentInfo.NaNSymbol
                     Return ""
                 Case Else
                     Return CStr(str)
@@ -719,20 +719,20 @@ Public Class MainForm
             ' 台の設定を決める
             Select Case CInt(Int(Rnd() * 30))
                 Case 1, 2, 3
-                    AppState.Engine.Setting = CStr(6)
+                    AppState.Engine.CurrentConfig = CStr(6)
                 Case 4, 5, 6
-                    AppState.Engine.Setting = CStr(5)
+                    AppState.Engine.CurrentConfig = CStr(5)
                 Case 0, 7, 8, 9
-                    AppState.Engine.Setting = CStr(4)
+                    AppState.Engine.CurrentConfig = CStr(4)
                 Case 10, 11, 12, 13, 14
-                    AppState.Engine.Setting = CStr(3)
+                    AppState.Engine.CurrentConfig = CStr(3)
                 Case 15, 16, 17, 18, 19, 20
-                    AppState.Engine.Setting = CStr(2)
+                    AppState.Engine.CurrentConfig = CStr(2)
                 Case 21, 22, 23, 24, 25, 26, 27, 28, 29
-                    AppState.Engine.Setting = CStr(1)
+                    AppState.Engine.CurrentConfig = CStr(1)
             End Select
 
-            DyokuJug0(CInt(AppState.Engine.Setting))
+            DyokuJug0(CInt(AppState.Engine.CurrentConfig))
 
             If Dshift = False Then
                 Setting1Button.BackColor = mold1
@@ -963,7 +963,7 @@ Public Class MainForm
             ' No game has been played on this machine yet.
             If AppState.GameNo = 1 Then Return
             Me.ProbabilityGroup.Visible = True
-            Select Case AppState.Engine.Setting
+            Select Case AppState.Engine.CurrentConfig
                 Case CStr(1)
                     Setting1Button.BackColor = Color.Red
                 Case CStr(2)
@@ -984,7 +984,7 @@ Public Class MainForm
             '-------------------------------------------------
             '履歴への登録
             '-------------------------------------------------
-            If tStr = AppState.Engine.Setting Then
+            If tStr = AppState.Engine.CurrentConfig Then
                 ' A correct guess adds the points left. A wrong one records 0.
                 mtotalr = mtotalr + Dti
             Else
@@ -996,7 +996,7 @@ Public Class MainForm
             strSql2 = "INSERT INTO GAME VALUES (" & AppState.PlayNo & "," & _
                 AppState.GameNo - 1 & "," & _
                 tStr & "," & _
-                AppState.Engine.Setting & "," & _
+                AppState.Engine.CurrentConfig & "," & _
                 Dti & "," & _
                 mtotalr & ")"
 
@@ -1231,7 +1231,7 @@ Public Class MainForm
             DstrmoveqSql = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
             DstrmoveqSql = DstrmoveqSql & "('P'," & AppState.PlayNo & "," & AppState.GameNo - 1 & "," & AppState.Medals & "," & _
                 AppState.PlayerTotal & "," & _
-                AppState.Engine.Setting & ",'" & DsouSen & "',0,'0')"
+                AppState.Engine.CurrentConfig & ",'" & DsouSen & "',0,'0')"
             ' Batch runs write to the recorder, not the local database. Keep deletes and
             ' inserts on the same store.
             If AppState.BatchMode Then
@@ -1284,9 +1284,9 @@ Public Class MainForm
 
         Try
             AppState.PlayNo += 1
-            AppState.Engine.Setting = CStr(imods)
+            AppState.Engine.CurrentConfig = CStr(imods)
 
-            AppState.Engine.Reset()
+            AppState.Engine.ClearCounts()
 
             AppState.GameNo = 1
             AppState.Medals = 0
@@ -1348,7 +1348,7 @@ Public Class MainForm
                     Dchannel = 100
                     ' The setting is set directly here. The reset of counters comes from
                     ' DyokuJug0 at the end of FinishKatSession.
-                    AppState.Engine.Setting = CStr(mMonitor._digits(kai1))
+                    AppState.Engine.CurrentConfig = CStr(mMonitor._digits(kai1))
                     DsimuRoop(1, Dchannel)
                     FinishKatSession()
                 Next

@@ -16,7 +16,7 @@ Public Class ProbabilityModel
     ''' Indexed 1 to 6 by setting, and slot 0 is never read. Values are "one in N". For example, 1 /
     ''' _bigRates(1) ≈ 0.00348 per game.
     ''' </summary>
-    Private _bigRates(), _regRates(), _bRates(), _cRates() As Double
+    Public _bigRates(), _regRates(), _bRates(), _cRates() As Double
 
     Private _distributions As Distributions
 

@@ -52,18 +52,18 @@ Public Class ResultsForm
             '設定別最終総ゲーム数を調べる（枚数＝回数）
             '最終ゲーム数はテーブルの中の３つ目のデータを使う
             sql = "SELECT COUNT(*) FROM KAT"
-            gameCount = CInt(_mainForm._database.ExecuteScalar(sql))
+            gameCount = CInt(_mainForm._database.QueryScalar(sql))
             ' With no rows, returns before maxGame is used as a divisor, leaving the grids empty.
             If gameCount = 0 Then
                 Exit Sub
             End If
             sql = "SELECT MAX(PNO) FROM KAT"
-            maxGame = CInt(_mainForm._database.ExecuteScalar(sql))
+            maxGame = CInt(_mainForm._database.QueryScalar(sql))
 
             ' The 100.0 makes the share a real division: 30 of this player's 120 rows gives 25.0,
             ' shown with one decimal.
             sql = "select CONF,AVG(GNO),AVG(COIN),COUNT(*),COUNT(*)*100.0/(SELECT COUNT(*) FROM KAT WHERE PLAYER='P') from KAT WHERE PLAYER='P' GROUP BY CONF order by CONF"
-            playerTable = _mainForm._database.GetDataTable(sql)
+            playerTable = _mainForm._database.QueryTable(sql)
             _playerFormatter.ResetFromTable(playerTable)
             Me.PlayerGrid.DataSource = playerTable
             headers = New String() {"設定", "平均Ｇ数", "メダル収支", "台数", "構成比率(%)"}
@@ -76,7 +76,7 @@ Public Class ResultsForm
             ' maxGame is taken over both players, so each player's TCOIN is read at that same last
             ' PNO.
             sql = "SELECT TCOIN FROM KAT WHERE PLAYER='P' AND PNO=" & maxGame
-            coins = CInt(_mainForm._database.ExecuteScalar(sql))
+            coins = CInt(_mainForm._database.QueryScalar(sql))
             ' "/" on integers gives a Double in Visual Basic, so TCOIN 1200 at PNO 40 shows
             ' "30.0".
             Me.PlayerRateBox.Text = Format(coins / maxGame, "0.0")
@@ -87,7 +87,7 @@ Public Class ResultsForm
                 Me.OpponentGrid.CaptionText = "勝男くん：シェアウェア未登録"
             Else
                 sql = "select CONF,AVG(GNO),AVG(COIN),COUNT(*),COUNT(*)*100.0/(SELECT COUNT(*) FROM KAT WHERE PLAYER='K') from KAT WHERE PLAYER='K' GROUP BY CONF order by CONF"
-                opponentTable = _mainForm._database.GetDataTable(sql)
+                opponentTable = _mainForm._database.QueryTable(sql)
                 _opponentFormatter.ResetFromTable(opponentTable)
                 Me.OpponentGrid.DataSource = opponentTable
                 headers = New String() {"設定", "平均Ｇ数", "メダル収支", "台数", "構成比率(%)"}
@@ -98,7 +98,7 @@ Public Class ResultsForm
 
 
                 sql = "SELECT TCOIN FROM KAT WHERE PLAYER='K' AND PNO=" & maxGame
-                coins = CInt(_mainForm._database.ExecuteScalar(sql))
+                coins = CInt(_mainForm._database.QueryScalar(sql))
                 Me.OpponentRateBox.Text = Format(coins / maxGame, "0.0")
             End If
         Catch ex As Exception

@@ -1,5 +1,3 @@
-Imports ut.VB
-
 ''' <summary>
 ''' Tracks one play session and reports at most one alert for it. The report is written as a "K" row
 ''' through WriteRecord.
@@ -119,12 +117,12 @@ Public Class SessionMonitor
             ' *
             ' * ブドウ判定
             ' *
-            If _reported = False And (fn Mod 100 = 0) And fn >= 500 Then
+            If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 500 Then
 
-                ' At fn 500 this gives 62.848, so the alert fires when the count is below 53.42.
-                grapeLimit = 0.1562 * fn - 15.252
+                ' At AppState.GameNo 500 this gives 62.848, so the alert fires when the count is below 53.42.
+                grapeLimit = 0.1562 * AppState.GameNo - 15.252
 
-                grapeCount = gb.cg.Item(gb.cm.IndexOf("B"))
+                grapeCount = AppState.Engine.MachineHits(AppState.Engine.MachineNames.IndexOf("B"))
 
                 If grapeCount < grapeLimit * 0.85 Then
 
@@ -141,11 +139,11 @@ Public Class SessionMonitor
             ' *
             ' * ブドウ判定
             ' *
-            If _reported = False And (fn Mod 100 = 0) And fn >= 200 Then
+            If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 200 Then
 
-                grapeLimit = 0.1562 * fn - 15.252
+                grapeLimit = 0.1562 * AppState.GameNo - 15.252
 
-                grapeCount = gb.cg.Item(gb.cm.IndexOf("B"))
+                grapeCount = AppState.Engine.MachineHits(AppState.Engine.MachineNames.IndexOf("B"))
 
                 If grapeCount < grapeLimit And HasHighRegRate() = False Then
 
@@ -162,13 +160,13 @@ Public Class SessionMonitor
             ' *
             ' * REG判定
             ' *
-            If _reported = False And (fn Mod 100 = 0) And fn >= 500 Then
+            If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 500 Then
 
                 ' This limit is negative below 1334 games. At 1400 it is 0.2 × 0.82 = 0.164, so
                 ' 1400 is the first mark that can fire.
-                bonusLimit = 0.003 * fn - 4
+                bonusLimit = 0.003 * AppState.GameNo - 4
 
-                bonusCount = gb.cf.Item(gb.cn.IndexOf("REG"))
+                bonusCount = AppState.Engine.ConfigHits(AppState.Engine.PrizeNames.IndexOf("REG"))
 
                 If bonusCount < bonusLimit * 0.82 Then
 
@@ -185,12 +183,12 @@ Public Class SessionMonitor
             ' *
             ' * BONUS判定
             ' *
-            If _reported = False And (fn Mod 100 = 0) And fn >= 200 Then
+            If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 200 Then
 
                 ' This limit is positive only above about 709 games. At 800 it is 0.5843.
-                bonusLimit = 0.0064 * fn - 4.5357
+                bonusLimit = 0.0064 * AppState.GameNo - 4.5357
 
-                bonusCount = gb.cf.Item(gb.cn.IndexOf("BIG")) + gb.cf.Item(gb.cn.IndexOf("REG"))
+                bonusCount = AppState.Engine.ConfigHits(AppState.Engine.PrizeNames.IndexOf("BIG")) + AppState.Engine.ConfigHits(AppState.Engine.PrizeNames.IndexOf("REG"))
 
                 If bonusCount < bonusLimit And HasHighRegRate() = False Then
 
@@ -207,11 +205,11 @@ Public Class SessionMonitor
             ' *
             ' * BONUS判定
             ' *
-            If _reported = False And (fn Mod 100 = 0) And fn >= 200 Then
+            If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 200 Then
 
-                bonusLimit = 0.0064 * fn - 4.5357
+                bonusLimit = 0.0064 * AppState.GameNo - 4.5357
 
-                bonusCount = gb.cf.Item(gb.cn.IndexOf("BIG")) + gb.cf.Item(gb.cn.IndexOf("REG"))
+                bonusCount = AppState.Engine.ConfigHits(AppState.Engine.PrizeNames.IndexOf("BIG")) + AppState.Engine.ConfigHits(AppState.Engine.PrizeNames.IndexOf("REG"))
 
                 If bonusCount < bonusLimit Then
 
@@ -236,7 +234,7 @@ Public Class SessionMonitor
             ' *
             ' * BONUS＋ブドウ判定
             ' *
-            If _reported = False And (fn Mod 100 = 0) And fn >= 200 Then
+            If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 200 Then
 
                 ' This block reuses the limits and counts set above in this same call, by the
                 ' blocks with the same gating at 200+ games. Reordering or removing those blocks
@@ -254,14 +252,14 @@ Public Class SessionMonitor
             ' *
             ' * 損切判定
             ' *
-            If _reported = False And (fn Mod 100 = 0) And fn >= 600 Then
+            If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 600 Then
 
                 Dim lossLimit As Double
 
-                ' At fn 600 this gives -40.64. Times 1.1 it becomes -44.704, a stricter bound.
-                lossLimit = -0.0494 * fn - 11
+                ' At AppState.GameNo 600 this gives -40.64. Times 1.1 it becomes -44.704, a stricter bound.
+                lossLimit = -0.0494 * AppState.GameNo - 11
 
-                If fq < lossLimit * 1.1 Then
+                If AppState.Medals < lossLimit * 1.1 Then
 
                     _lossCount += 1
 
@@ -282,7 +280,7 @@ Public Class SessionMonitor
             ' *
             ' * 低設定判定
             ' *
-            If _reported = False And (fn Mod 100 = 0) And fn >= 400 Then
+            If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 400 Then
 
                 ' Entries 0 and 1 are settings 1 and 2, as percentages.
                 If _combinedProbabilities.Item(0) + _combinedProbabilities.Item(1) > 62.5 Then
@@ -297,7 +295,7 @@ Public Class SessionMonitor
 
             ' Only the exact mark 7000 counts. A session that never calls this at 7000 gets no
             ' finished-run alert.
-            If _reported = False And fn = 7000 Then
+            If _reported = False And AppState.GameNo = 7000 Then
 
                 _alertReason = "完走"
 
@@ -321,9 +319,9 @@ Public Class SessionMonitor
 
         Dim regLimit As Double
 
-        regLimit = 0.003 * fn - 4
+        regLimit = 0.003 * AppState.GameNo - 4
 
-        If gb.cf.Item(gb.cn.IndexOf("REG")) >= regLimit Then Return True Else Return False
+        If AppState.Engine.ConfigHits(AppState.Engine.PrizeNames.IndexOf("REG")) >= regLimit Then Return True Else Return False
 
     End Function
 
@@ -338,21 +336,21 @@ Public Class SessionMonitor
 
                 Case "P"
 
-                    ' The total is updated before the insert, so TCOIN includes this row's fq.
-                    fs += fq
+                    ' The total is updated before the insert, so TCOIN includes this row's AppState.Medals.
+                    AppState.PlayerTotal += AppState.Medals
 
                     header = "INSERT INTO " & "KAT (" & "PLAYER," & "PNO," & "GNO," & "COIN," & "TCOIN," & _
                          "CONF," & "REASON," & "PARAM," & "C1" & ") VALUES "
 
-                    ' GNO is fn - 1 here but fn in the "K" row.
+                    ' GNO is AppState.GameNo - 1 here but AppState.GameNo in the "K" row.
                     sql = header & _
                     "(" & _
                     "'" & "P" & "'," & _
-                    CStr(fm) & "," & _
-                    CStr(fn - 1) & "," & _
-                    CStr(fq) & "," & _
-                    CStr(fs) & "," & _
-                    gb.qq & "," & _
+                    CStr(AppState.PlayNo) & "," & _
+                    CStr(AppState.GameNo - 1) & "," & _
+                    CStr(AppState.Medals) & "," & _
+                    CStr(AppState.PlayerTotal) & "," & _
+                    AppState.Engine.CurrentConfig & "," & _
                     "'" & _alertReason & "'" & "," & _
                     "0" & "," & _
                     "'" & "0" & "'" & _
@@ -362,7 +360,7 @@ Public Class SessionMonitor
 
                     If _form._licenseStatus = 114 Then
 
-                        fr += fq
+                        AppState.RivalTotal += AppState.Medals
 
                         header = "INSERT INTO " & "KAT (" & "PLAYER," & "PNO," & "GNO," & "COIN," & "TCOIN," & _
                         "CONF," & "REASON," & "PARAM," & "C1" & ") VALUES "
@@ -370,13 +368,13 @@ Public Class SessionMonitor
                         sql = header & _
                         "(" & _
                         "'" & "K" & "'," & _
-                        CStr(fm) & "," & _
-                        CStr(fn) & "," & _
-                        CStr(fq) & "," & _
-                        CStr(fr) & "," & _
-                        gb.qq & "," & _
+                        CStr(AppState.PlayNo) & "," & _
+                        CStr(AppState.GameNo) & "," & _
+                        CStr(AppState.Medals) & "," & _
+                        CStr(AppState.RivalTotal) & "," & _
+                        AppState.Engine.CurrentConfig & "," & _
                         "'" & _alertReason & "'" & "," & _
-                        CStr(ga) & "," & _
+                        CStr(AppState.LoopIndex) & "," & _
                         "'" & Replace(_form._statusText, "'", "''") & "'" & _
                         ")"
 
@@ -384,7 +382,7 @@ Public Class SessionMonitor
 
             End Select
 
-            If fh = True Then _form._sqlRecorder.bm(sql) Else _form._database.pf(sql)
+            If AppState.BatchMode = True Then _form._sqlRecorder.ExecuteUpdate(sql) Else _form._database.ExecuteNonQuery(sql)
 
         Catch ex As Exception
             Call HandleError(ex)
@@ -400,20 +398,20 @@ Public Class SessionMonitor
         Try
 
             ' All lists below are rebuilt from the current counts on every call.
-            _model._gameCount = fn
+            _model._gameCount = AppState.GameNo
 
-            _model._bigCount = gb.cf.Item(gb.cn.IndexOf("BIG"))
-            _model._regCount = gb.cf.Item(gb.cn.IndexOf("REG"))
+            _model._bigCount = AppState.Engine.ConfigHits(AppState.Engine.PrizeNames.IndexOf("BIG"))
+            _model._regCount = AppState.Engine.ConfigHits(AppState.Engine.PrizeNames.IndexOf("REG"))
 
-            _model._bValue = gb.cg.Item(gb.cm.IndexOf("B"))
-            _model._cValue = gb.cg.Item(gb.cm.IndexOf("C"))
+            _model._bValue = AppState.Engine.MachineHits(AppState.Engine.MachineNames.IndexOf("B"))
+            _model._cValue = AppState.Engine.MachineHits(AppState.Engine.MachineNames.IndexOf("C"))
 
             _combinedProbabilities = _model.GetCombinedProbabilities()
             _bigProbabilities = _model.GetBigProbabilities()
             _regProbabilities = _model.GetRegProbabilities()
 
             ' _bValue is a Double passed to an Integer parameter, so it is rounded.
-            _symbolProbabilities = _model.GetSymbolProbabilities("B", fn, _model._bValue)
+            _symbolProbabilities = _model.GetSymbolProbabilities("B", AppState.GameNo, _model._bValue)
 
             Return ""
 
@@ -464,9 +462,9 @@ Public Class SessionMonitor
     ' *
     Private Sub HandleError(ByVal ex As Exception)
 
-        ' In DebugMode the full exception is shown. Otherwise only a generic retry message
+        ' In AppState.DebugMode the full exception is shown. Otherwise only a generic retry message
         ' appears.
-        If DebugMode Then MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "エラー") Else _
+        If AppState.DebugMode Then MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "エラー") Else _
         MsgBox("エラーが発生しました。" & vbCrLf & "お手数ですがやり直してください。", MsgBoxStyle.Exclamation, "エラー")
 
     End Sub

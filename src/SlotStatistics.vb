@@ -62,6 +62,7 @@ Public Class SlotStatistics
     'データ整形
     Public IsLoaded As Boolean = False
     Public Comment As String
+    Public RivalMode As Boolean     '立ち回り中
 
     ''' <summary>
     ''' Resets only the tallies; the table in Slots stays loaded.

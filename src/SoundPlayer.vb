@@ -26,6 +26,8 @@ Public Class SoundPlayer
                 strSoundFileLocation &= "windows xp information bar.wav"
             Case SoundKind.Ding
                 strSoundFileLocation &= "ding.wav"
+            Case SoundKind.Complete
+                strSoundFileLocation &= "tada.wav"
         End Select
 
         For i As Integer = 0 To noflash - 1
@@ -44,6 +46,7 @@ Public Class SoundPlayer
         Exclamation = 2
         Information = 3
         Ding = 4
+        Complete = 5
     End Enum
 
 End Class

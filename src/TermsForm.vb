@@ -16,14 +16,14 @@ Public Class TermsForm
     Private Sub AcceptButton_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles AcceptButton.Click
         ' The choice is stored before closing so the caller can read it once the dialog ends.
-        ' Closing from the title bar sets neither value, so fiRegist keeps its previous state.
-        fiRegist = True
+        ' Closing from the title bar sets neither value, so AppState.TermsAccepted keeps its previous state.
+        AppState.TermsAccepted = True
         Me.Close()
     End Sub
 
     Private Sub DeclineButton_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles DeclineButton.Click
-        fiRegist = False
+        AppState.TermsAccepted = False
         Me.Close()
     End Sub
 

@@ -1,0 +1,8 @@
+Module Startup
+
+    <STAThread()> _
+    Sub Main()
+        MainForm.StartApplication()
+    End Sub
+
+End Module
