@@ -1,6 +1,6 @@
 /* Stand-in for the two Windows calls the program makes, which Mono can't load here: winmm.dll's
-   PlaySound (built as libwinmm.dll.so) and user32's MoveWindow (built as libuser32.so). They play
-   and move nothing: PlaySound names the sound on stderr, and both report success. */
+   PlaySound and user32's MoveWindow, built as libwinapi.so, to which src/App.config maps both. They
+   play and move nothing: PlaySound names the sound on stderr, and both report success. */
 #include <stdio.h>
 
 int PlaySound(const char *sound, int module, int flags)

@@ -49,8 +49,11 @@ Public Module Harness
             ElseIf _handlers.ContainsKey(window.GetType()) Then
                 Dim handler As Action(Of Form) = _handlers(window.GetType())
                 _handlers.Remove(window.GetType())
-                handler(window)
-                If window.Visible Then window.Close()
+                ' Posted, so that a message box the handler opens is answered by the next tick.
+                window.BeginInvoke(New MethodInvoker(Sub()
+                                                         handler(window)
+                                                         If window.Visible Then window.Close()
+                                                     End Sub))
             End If
         Next
     End Sub

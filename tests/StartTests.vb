@@ -40,6 +40,12 @@ Public Class StartTests
                 Assert.Equal("ABCJEX1234567890AB", form._licenseKey)
                 Assert.Equal(323, form._licenseStatus)
             End Using
+            ' No key file at all: an error box, and still unregistered.
+            IO.File.Delete(keyFile)
+            Using form As MainForm = StartMain()
+                Assert.Equal(323, form._licenseStatus)
+                Assert.StartsWith("エラー", Boxes.Single())
+            End Using
         Finally
             IO.File.Copy("gt.dll", keyFile, True)
         End Try
