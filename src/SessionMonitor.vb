@@ -119,7 +119,7 @@ Public Class SessionMonitor
             ' *
             If _reported = False And (AppState.GameNo Mod 100 = 0) And AppState.GameNo >= 500 Then
 
-                ' At AppState.GameNo 500 this gives 62.848, so the alert fires when the count is below 53.42.
+                ' At game 500 this gives 62.848, so the alert fires when the count is below 53.42.
                 grapeLimit = 0.1562 * AppState.GameNo - 15.252
 
                 grapeCount = AppState.Engine.MachineHits(AppState.Engine.MachineNames.IndexOf("B"))
@@ -256,7 +256,7 @@ Public Class SessionMonitor
 
                 Dim lossLimit As Double
 
-                ' At AppState.GameNo 600 this gives -40.64. Times 1.1 it becomes -44.704, a stricter bound.
+                ' At game 600 this gives -40.64. Times 1.1 it becomes -44.704, a stricter bound.
                 lossLimit = -0.0494 * AppState.GameNo - 11
 
                 If AppState.Medals < lossLimit * 1.1 Then
@@ -336,13 +336,13 @@ Public Class SessionMonitor
 
                 Case "P"
 
-                    ' The total is updated before the insert, so TCOIN includes this row's AppState.Medals.
+                    ' The total is updated before the insert, so TCOIN includes this row's medals.
                     AppState.PlayerTotal += AppState.Medals
 
                     header = "INSERT INTO " & "KAT (" & "PLAYER," & "PNO," & "GNO," & "COIN," & "TCOIN," & _
                          "CONF," & "REASON," & "PARAM," & "C1" & ") VALUES "
 
-                    ' GNO is AppState.GameNo - 1 here but AppState.GameNo in the "K" row.
+                    ' GNO is GameNo - 1 here but GameNo in the "K" row.
                     sql = header & _
                     "(" & _
                     "'" & "P" & "'," & _
@@ -462,7 +462,7 @@ Public Class SessionMonitor
     ' *
     Private Sub HandleError(ByVal ex As Exception)
 
-        ' In AppState.DebugMode the full exception is shown. Otherwise only a generic retry message
+        ' In DebugMode the full exception is shown. Otherwise only a generic retry message
         ' appears.
         If AppState.DebugMode Then MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "エラー") Else _
         MsgBox("エラーが発生しました。" & vbCrLf & "お手数ですがやり直してください。", MsgBoxStyle.Exclamation, "エラー")

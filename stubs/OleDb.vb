@@ -7,35 +7,15 @@ Imports Stubs
 Namespace Global.System.Data.OleDb
 
     Public Class OleDbConnection
-        Public ConnectionString As String
-        Friend Database As SqliteConnection
+        Inherits SqliteConnectionStandIn
 
-        Public Sub Open()
-            Database = SqliteFile.Open(SqliteFile.Setting(ConnectionString, "Data Source"))
-        End Sub
-
-        Public Sub Close()
-            If Database IsNot Nothing Then Database.Dispose()
-            Database = Nothing
-        End Sub
+        Protected Overrides Function FilePath() As String
+            Return SqliteFile.Setting(ConnectionString, "Data Source")
+        End Function
     End Class
 
     Public Class OleDbCommand
-        Public Connection As OleDbConnection
-        Public CommandText As String
-        Public CommandType As CommandType
-
-        Friend Function ToSqlite() As SqliteCommand
-            Return New SqliteCommand(CommandText, Connection.Database)
-        End Function
-
-        Public Function ExecuteScalar() As Object
-            Return ToSqlite().ExecuteScalar()
-        End Function
-
-        Public Function ExecuteNonQuery() As Integer
-            Return ToSqlite().ExecuteNonQuery()
-        End Function
+        Inherits SqliteCommandStandIn(Of OleDbConnection)
     End Class
 
     Public Class OleDbDataAdapter

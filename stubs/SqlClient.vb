@@ -8,17 +8,11 @@ Imports Stubs
 Namespace Global.System.Data.SqlClient
 
     Public Class SqlConnection
-        Public ConnectionString As String
-        Friend Database As SqliteConnection
+        Inherits SqliteConnectionStandIn
 
-        Public Sub Open()
-            Database = SqliteFile.Open("data/" & SqliteFile.Setting(ConnectionString, "Initial Catalog") & ".db")
-        End Sub
-
-        Public Sub Close()
-            If Database IsNot Nothing Then Database.Dispose()
-            Database = Nothing
-        End Sub
+        Protected Overrides Function FilePath() As String
+            Return "data/" & SqliteFile.Setting(ConnectionString, "Initial Catalog") & ".db"
+        End Function
 
         Public ReadOnly Property State() As ConnectionState
             Get
@@ -29,26 +23,16 @@ Namespace Global.System.Data.SqlClient
     End Class
 
     Public Class SqlCommand
-        Public Connection As SqlConnection
-        Public CommandText As String
-        Public CommandType As CommandType
+        Inherits SqliteCommandStandIn(Of SqlConnection)
         Public Parameters As New SqlParameterCollection()
 
-        Friend Function ToSqlite() As SqliteCommand
-            Dim sql As String = Text.RegularExpressions.Regex.Replace(CommandText, "^\s*TRUNCATE\s+TABLE\b", "DELETE FROM", Text.RegularExpressions.RegexOptions.IgnoreCase)
-            Dim command As New SqliteCommand(sql, Connection.Database)
+        Friend Overrides Function ToSqlite() As SqliteCommand
+            Dim command As SqliteCommand = MyBase.ToSqlite()
+            command.CommandText = Text.RegularExpressions.Regex.Replace(CommandText, "^\s*TRUNCATE\s+TABLE\b", "DELETE FROM", Text.RegularExpressions.RegexOptions.IgnoreCase)
             For Each parameter As SqlParameter In Parameters
                 command.Parameters.AddWithValue(parameter.ParameterName, parameter.Value)
             Next
             Return command
-        End Function
-
-        Public Function ExecuteScalar() As Object
-            Return ToSqlite().ExecuteScalar()
-        End Function
-
-        Public Function ExecuteNonQuery() As Integer
-            Return ToSqlite().ExecuteNonQuery()
         End Function
 
         Public Function ExecuteReader(Optional ByVal behavior As CommandBehavior = CommandBehavior.Default) As SqlDataReader

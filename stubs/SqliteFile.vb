@@ -1,5 +1,6 @@
-' Stand-in helper shared by the OleDb and SqlClient stand-ins in this folder: it opens an SQLite file
-' through Debian's Mono.Data.Sqlite in place of the Access and SQL Server databases this machine lacks.
+' Stand-in helpers shared by the OleDb and SqlClient stand-ins in this folder: they open and query an
+' SQLite file through Debian's Mono.Data.Sqlite in place of the Access and SQL Server databases this
+' machine lacks.
 Imports Mono.Data.Sqlite
 
 Namespace Global.Stubs
@@ -35,5 +36,46 @@ Namespace Global.Stubs
         End Function
 
     End Module
+
+    ''' <summary>
+    ''' What the OleDb and SqlClient connections share: an SQLite file open between Open and Close.
+    ''' </summary>
+    Public MustInherit Class SqliteConnectionStandIn
+        Public ConnectionString As String
+        Friend Database As SqliteConnection
+
+        ''' <summary>The SQLite file that ConnectionString names.</summary>
+        Protected MustOverride Function FilePath() As String
+
+        Public Sub Open()
+            Database = SqliteFile.Open(FilePath())
+        End Sub
+
+        Public Sub Close()
+            If Database IsNot Nothing Then Database.Dispose()
+            Database = Nothing
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' What the OleDb and SqlClient commands share: CommandText run on the connection's file.
+    ''' </summary>
+    Public MustInherit Class SqliteCommandStandIn(Of TConnection As SqliteConnectionStandIn)
+        Public Connection As TConnection
+        Public CommandText As String
+        Public CommandType As CommandType
+
+        Friend Overridable Function ToSqlite() As SqliteCommand
+            Return New SqliteCommand(CommandText, Connection.Database)
+        End Function
+
+        Public Function ExecuteScalar() As Object
+            Return ToSqlite().ExecuteScalar()
+        End Function
+
+        Public Function ExecuteNonQuery() As Integer
+            Return ToSqlite().ExecuteNonQuery()
+        End Function
+    End Class
 
 End Namespace

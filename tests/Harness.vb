@@ -58,6 +58,13 @@ Public Module Harness
         Next
     End Sub
 
+    ''' <summary>The key file that check() reads and the registration dialog writes.</summary>
+    Public ReadOnly Property KeyFile() As String
+        Get
+            Return Replace(Application.ExecutablePath, "Gets6_JugEx.exe", "gt.dll")
+        End Get
+    End Property
+
     ''' <summary>The rows a grid shows.</summary>
     Public Function Rows(ByVal grid As DataGrid) As Integer
         If grid.DataSource Is Nothing Then Return 0

@@ -23,7 +23,6 @@ Public Class MenuTests
 
     <Fact>
     Public Sub RegistrationSavesTheKeyThatTheNextStartChecks()
-        Dim keyFile As String = Replace(Application.ExecutablePath, "Gets6_JugEx.exe", "gt.dll")
         Try
             Using form As MainForm = StartMain()
                 Dim code As String = Nothing
@@ -36,7 +35,7 @@ Public Class MenuTests
                 Assert.NotEqual("", code)
                 Assert.Equal(mac.AdapterInfo.GetMac("MINT"), code)
                 Assert.StartsWith("シェアウェア登録", Boxes.Single())
-                Assert.Equal(New String() {"QWJEXTYPEDKEY"}, IO.File.ReadAllLines(keyFile))
+                Assert.Equal(New String() {"QWJEXTYPEDKEY"}, IO.File.ReadAllLines(KeyFile))
                 Assert.Equal(323, form._licenseStatus)
             End Using
             Using form As MainForm = StartMain()
@@ -44,7 +43,7 @@ Public Class MenuTests
                 Assert.Equal(323, form._licenseStatus)
             End Using
         Finally
-            IO.File.Copy("gt.dll", keyFile, True)
+            IO.File.Copy("gt.dll", KeyFile, True)
         End Try
     End Sub
 

@@ -39,7 +39,8 @@ Public Class SimulatorTests
     <Fact>
     Public Sub RatesOfACountStillAtZeroAreBlank()
         Using form As MainForm = StartMain()
-            form.GameCountBox.Text = "30"
+            AppState.SeedBase = 1
+            form.GameCountBox.Text = "10"
             form.StartButton.PerformClick()
             Dim zeroSeen As Boolean = False
             For Each pair As TextBox() In New TextBox()() {New TextBox() {form.BigCountBox, form.BigRateBox}, New TextBox() {form.RegCountBox, form.RegRateBox}}

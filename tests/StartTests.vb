@@ -27,7 +27,6 @@ Public Class StartTests
 
     <Fact>
     Public Sub AnUnregisteredCopyStaysUnregistered()
-        Dim keyFile As String = Replace(Application.ExecutablePath, "Gets6_JugEx.exe", "gt.dll")
         Try
             Using form As MainForm = StartMain()
                 Assert.Equal(323, form._licenseStatus)
@@ -35,19 +34,19 @@ Public Class StartTests
                 Assert.Empty(Boxes)
             End Using
             ' A key made for another machine's adapter.
-            IO.File.WriteAllText(keyFile, "ABCJEX1234567890AB" & vbCrLf)
+            IO.File.WriteAllText(KeyFile, "ABCJEX1234567890AB" & vbCrLf)
             Using form As MainForm = StartMain()
                 Assert.Equal("ABCJEX1234567890AB", form._licenseKey)
                 Assert.Equal(323, form._licenseStatus)
             End Using
             ' No key file at all: an error box, and still unregistered.
-            IO.File.Delete(keyFile)
+            IO.File.Delete(KeyFile)
             Using form As MainForm = StartMain()
                 Assert.Equal(323, form._licenseStatus)
                 Assert.StartsWith("エラー", Boxes.Single())
             End Using
         Finally
-            IO.File.Copy("gt.dll", keyFile, True)
+            IO.File.Copy("gt.dll", KeyFile, True)
         End Try
     End Sub
 
