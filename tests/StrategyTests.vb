@@ -1,9 +1,5 @@
 Public Class StrategyTests
 
-    Private Function Count(ByVal form As MainForm, ByVal player As String) As Long
-        Return CLng(form._database.QueryScalar("SELECT COUNT(*) FROM KAT WHERE PLAYER='" & player & "'"))
-    End Function
-
     <Fact>
     Public Sub TheUnregisteredRivalDoesNotPlay()
         Using form As MainForm = StartMain()
@@ -14,7 +10,7 @@ Public Class StrategyTests
 
             Dim row As DataRow = form._database.QueryTable("SELECT PNO, GNO, COIN, TCOIN, REASON FROM KAT").Rows(0)
             Assert.Equal(New Object() {1L, 1000L, CLng(medals), CLng(medals), "台移動"}, row.ItemArray)
-            Assert.Equal(0L, Count(form, "K"))
+            Assert.Equal(0L, form._database.QueryScalar("SELECT COUNT(*) FROM KAT WHERE PLAYER='K'"))
             Assert.Equal(1, Rows(form.PlayerGrid))
             Assert.Contains("未登録", form.RivalGrid.CaptionText)
             Assert.Equal(2, AppState.PlayNo)
@@ -32,8 +28,7 @@ Public Class StrategyTests
             form.KatAdd1000Button.PerformClick()
             form.NextMachineButton.PerformClick()
 
-            Assert.Equal(1L, Count(form, "P"))
-            Assert.Equal(1L, Count(form, "K"))
+            Assert.Equal(New Object() {"P", "K"}, form._database.QueryTable("SELECT PLAYER FROM KAT ORDER BY PLAYER DESC").Rows.Cast(Of DataRow)().Select(Function(r) r(0)).ToArray())
             Assert.Equal("勝男くん", form.RivalGrid.CaptionText)
             Assert.Equal(1, Rows(form.RivalGrid))
             Assert.Equal(CStr(AppState.RivalTotal), form.RivalTotalBox.Text)
