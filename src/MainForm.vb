@@ -405,6 +405,7 @@ Public Class MainForm
     Public Sub RunBonusSequence(ByVal DhasuYaku As String, ByVal gamesu As Integer)     'ボーナス消化
 
         Dim DhitYaku As String
+        Dim DspinHasu As String     ' the spin's own bonus part, so DhasuYaku still names this bonus
         Dim gotwPoint As Integer
         Dim Dgames As Integer
         Dim Dbll, Dberrys As Integer
@@ -435,7 +436,7 @@ Public Class MainForm
 
                 ' Bonus spins are numbered by BonusGameCount, a counter across all bonuses,
                 ' not by GameNo.
-                AppState.Engine.RecordSpin(AppState.BonusGameCount, DhitYaku, DhasuYaku, gotwPoint)
+                AppState.Engine.RecordSpin(AppState.BonusGameCount, DhitYaku, DspinHasu, gotwPoint)
 
                 If AppState.Medals < 0 Then
                     ' The log shows the balance before this spin's payout, which is added

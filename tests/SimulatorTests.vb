@@ -56,13 +56,18 @@ Public Class SimulatorTests
     <Fact>
     Public Sub TheDetailLogHoldsEveryGameAndGoesToNotepad()
         Using form As MainForm = StartMain()
+            AppState.SeedBase = 1
             form.DetailLogCheckBox.Checked = True
-            form.GameCountBox.Text = "300"
+            form.GameCountBox.Text = "1000"
             form.StartButton.PerformClick()
             Dim log As String = IO.File.ReadAllText("data/demelog.txt")
             Assert.StartsWith("---- START ----", log)
-            Assert.Contains("0300:  ", log)
-            Assert.Contains("---- 300G End----", log)
+            Assert.Contains("1000:  ", log)
+            Assert.Contains("---- 1000G End----", log)
+            ' Every bonus in the log is closed by its end line.
+            Assert.Contains("---- BIG ----", log)
+            Assert.Equal(Split(log, "---- BIG ----").Length, Split(log, "---- BIG End ----").Length)
+            Assert.Equal(Split(log, "---- REG ----").Length, Split(log, "---- REG End----").Length)
             Assert.Equal("", String.Join(vbLf, Boxes))
         End Using
     End Sub
