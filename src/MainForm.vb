@@ -1358,6 +1358,7 @@ Public Class MainForm
             Dsound.PlayRepeatedSound(SoundPlayer.SoundKind.Complete, 1)
             Dsound.PlayRepeatedSound(SoundPlayer.SoundKind.Notify, 5)
             AppState.BatchMode = False
+            AppState.QuietMode = False
         Catch Dyoriget6ex As Exception
             DExceptionWrite(Dyoriget6ex)
         End Try

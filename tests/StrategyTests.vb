@@ -91,6 +91,11 @@ Public Class StrategyTests
             Assert.Equal(0L, form._database.QueryScalar("SELECT COUNT(*) FROM KAT"))
             Assert.False(AppState.BatchMode)
             Assert.Empty(Boxes)
+            ' The screen is updated again afterwards.
+            form.NextGameButton.PerformClick()
+            form.Add100Button.PerformClick()
+            form.Setting1Button.PerformClick()
+            Assert.Equal(1, Rows(form.HistoryGrid))
         End Using
     End Sub
 
