@@ -1267,7 +1267,7 @@ Public Class MainForm
                 CdispDataGrid3()
                 Me.Refresh()
             End If
-            DyokuJug0(CInt(mMonitor._digits(AppState.PlayNo - 1)))
+            DyokuJug0(CInt(mMonitor._digits(AppState.PlayNo)))
         Catch Dyoriget6ex As Exception
             DExceptionWrite(Dyoriget6ex)
         End Try

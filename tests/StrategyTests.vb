@@ -55,14 +55,20 @@ Public Class StrategyTests
     End Sub
 
     <Fact>
-    Public Sub TheResultsChartShowsTwentyPlaysBySetting()
+    Public Sub TheResultsChartShowsThePlaysBySetting()
         Using form As MainForm = StartMain()
             form.GameStartButton.PerformClick()
-            For play As Integer = 1 To 20
+            For play As Integer = 1 To 24
                 form.KatAdd100Button.PerformClick()
                 form.NextMachineButton.PerformClick()
             Next
             Assert.True(form.ChartButton.Enabled)
+            ' The machines are set from the shuffled list: each 12 hold every setting twice.
+            For Each block As String In New String() {"PNO BETWEEN 1 AND 12", "PNO BETWEEN 13 AND 24"}
+                Dim counts As DataTable = form._database.QueryTable("SELECT CONF, COUNT(*) FROM KAT WHERE " & block & " GROUP BY CONF")
+                Assert.Equal(6, counts.Rows.Count)
+                Assert.All(counts.Rows.Cast(Of DataRow)(), Sub(r) Assert.Equal(2L, r(1)))
+            Next
 
             Dim settings, rate, rival As String
             OnOpen(Of ResultsForm)(Sub(chart)
@@ -75,8 +81,8 @@ Public Class StrategyTests
 
             Dim expected As DataTable = form._database.QueryTable("SELECT DISTINCT CONF FROM KAT ORDER BY CONF")
             Assert.Equal(String.Join(",", expected.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0)))), settings)
-            Dim total As Long = CLng(form._database.QueryScalar("SELECT TCOIN FROM KAT WHERE PNO=20"))
-            Assert.Equal(Format(total / 20, "0.0"), rate)
+            Dim total As Long = CLng(form._database.QueryScalar("SELECT TCOIN FROM KAT WHERE PNO=24"))
+            Assert.Equal(Format(total / 24, "0.0"), rate)
             Assert.Contains("未登録", rival)
             Assert.Empty(Boxes)
         End Using
