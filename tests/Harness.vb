@@ -12,9 +12,10 @@ Public Module Harness
     Private _handlers As New Dictionary(Of Type, Action(Of Form))
     Private WithEvents _timer As New Timer With {.Interval = 50}
 
-    Public Function StartMain(Optional ByVal accept As Boolean = True) As MainForm
+    ''' <summary>Starts the program; fresh, on databases made anew from their schemas.</summary>
+    Public Function StartMain(Optional ByVal accept As Boolean = True, Optional ByVal fresh As Boolean = True) As MainForm
         For Each name As String In New String() {"data/JugEX22.mdb", "data/SLOT.db", "data/demelog.txt"}
-            IO.File.Delete(name)
+            If fresh Then IO.File.Delete(name)
         Next
         ' What a new process starts with.
         AppState.QuietMode = False

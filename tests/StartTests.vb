@@ -9,9 +9,10 @@ Public Class StartTests
             form._database.ExecuteNonQuery("INSERT INTO GAME VALUES (1, 300, 2, 2, 97, 97)")
             form.Close()
         End Using
-        Using form As MainForm = StartMain()
-            ' A fresh start: the history holds only what GAME holds above PNO 0.
-            Assert.Equal(0, Rows(form.HistoryGrid))
+        Using form As MainForm = StartMain(fresh:=False)
+            ' The next start shows what GAME holds above PNO 0.
+            Assert.Equal(1, Rows(form.HistoryGrid))
+            Assert.Equal(New Object() {1L, 300L, 2L, 2L, 97L, 97L}, CType(form.HistoryGrid.DataSource, DataTable).Rows(0).ItemArray)
             Assert.Empty(Boxes)
         End Using
     End Sub
