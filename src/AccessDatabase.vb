@@ -34,7 +34,7 @@ Public Class AccessDatabase
             strConnection = strConnection & "Provider=Microsoft.Jet.OLEDB.4.0;"
             strConnection = strConnection & "USER ID=Admin;"
             If strPwd <> "" Then
-                strConnection = strConnection & "MS Access;PWD=" & strPwd
+                strConnection = strConnection & "Jet OLEDB:Database Password=" & strPwd
             End If
 
             objDBCon.ConnectionString = strConnection

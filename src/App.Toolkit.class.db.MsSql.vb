@@ -223,6 +223,7 @@ Public Class SqlHelper
             Dim paramCollection As SqlParameterCollection
             Dim i As Integer
             paramCollection = cmd.Parameters
+            paramCollection.Clear()
             For i = 0 To parameters.GetUpperBound(0) - 1
                 paramCollection.Add(parameters(i))
             Next
@@ -273,6 +274,7 @@ Public Class SqlHelper
             cmd.Connection = conn
             paramCount = paramList.Count / 4
             ReDim params(paramCount)
+            cmd.Parameters.Clear()
             For i = 0 To paramCount - 1
                 params(i) = New SqlParameter
                 params(i).ParameterName = paramList(i * 4)

@@ -35,7 +35,7 @@ Public Class GridFormatter
             End With
         Next
         ' 行（レコード）をロード
-        For rowIndex = 0 To sourceTable.Rows.Count
+        For rowIndex = 0 To sourceTable.Rows.Count - 1
             newRow = GridTable.NewRow
             For colIndex = 0 To GridTable.Columns.Count - 1
                 newRow(colIndex) = ""
@@ -181,6 +181,8 @@ EndPoint1:
     Public Sub ApplyTableStyle(ByRef dg As DataGrid, ByVal ColName As String, ByVal Cols As String(), ByVal Align As String(), ByVal Wid() As Integer)
         Dim t1 As New DataGridTableStyle()
         t1 = Me.BuildTableStyle(dg.DataSource, Cols, Align, Wid)
+        ' Nothing: BuildTableStyle has already shown why, and the grid keeps its style.
+        If t1 Is Nothing Then Exit Sub
         ' A style collection cannot hold two styles with the same MappingName, so the old
         ' style is removed before the new one is added.
         If dg.TableStyles.Contains(t1.MappingName) Then dg.TableStyles.Clear()

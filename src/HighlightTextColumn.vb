@@ -65,10 +65,9 @@ Public Class HighlightTextColumn
                 strTmp = ""
             End If
 
-            If FormatPattern <> "" Then
-                ' CDbl throws on empty or non-numeric text, including a DBNull cell turned
-                ' into "". The throw goes to the catch below before anything is filled, so
-                ' that cell paints nothing.
+            If FormatPattern <> "" And IsNumeric(strTmp) Then
+                ' Only text that parses as a number is formatted, so an empty, DBNull or
+                ' plain-text cell is still painted as it is.
                 strTmp = Strings.Format(CDbl(strTmp), FormatPattern)
             End If
 
@@ -85,13 +84,14 @@ Public Class HighlightTextColumn
             'Color Setting
 
             '文字列判定
-            CellText = SourceTable.Rows(rowNum).Item(mCol)
+            Dim viewRow As DataRow = CType(cm.List(rowNum), DataRowView).Row
+            CellText = SourceTable.Rows(viewRow.Table.Rows.IndexOf(viewRow)).Item(mCol).ToString()
 
-            ' The tag is looked up with rowNum as a direct index into SourceTable.Rows, so
-            ' SourceTable must be set and the table row at that position is the one read. A
-            ' value starting "[$" picks colours from its next three letters in any case, e.g.
-            ' "[$red..." gives a red back. Unknown tags keep the row colours. The tag stays in
-            ' the drawn text.
+            ' The tag is read from the SourceTable row at the position that the shown row has in
+            ' its own table, so a sorted or filtered view keeps each row's tag; a DBNull tag
+            ' reads as "". SourceTable must be set. A value starting "[$" picks colours from its
+            ' next three letters in any case, e.g. "[$red..." gives a red back. Unknown tags keep
+            ' the row colours. The tag stays in the drawn text.
             If Mid(CellText, 1, 2) = "[$" Then
                 Dim addStyle As String = Mid(CellText, 3, 3).ToUpper
                 Select Case addStyle
@@ -151,8 +151,8 @@ Public Class HighlightTextColumn
 
             Dim strFormat As New StringFormat
 
-            ' Alignment follows the edit TextBox, which Edit sets from TextAlignment.
-            Select Case Me.TextBox.TextAlign
+            ' Alignment follows TextAlignment, which Edit also gives the edit TextBox.
+            Select Case Me.TextAlignment
                 Case HorizontalAlignment.Left
                     strFormat.Alignment = StringAlignment.Near
                 Case HorizontalAlignment.Center
@@ -166,29 +166,31 @@ Public Class HighlightTextColumn
 
             'Font
 
-            Dim cellFont As New Font(FontFamily.GenericSansSerif, 8.25!, myFontstyle)
+            Dim cellFont As New Font(Me.DataGridTableStyle.DataGrid.Font, myFontstyle)
 
-            ' Unlike FormatPattern, the column's own Format is applied only when the text
+            ' As with FormatPattern, the column's own Format is applied only when the text
             ' parses as a number, so plain text passes through.
             If Not Me.Format = "" And IsNumeric(strTmp) Then
                 strTmp = Strings.Format(CDbl(strTmp), Me.Format)
             End If
 
-            Select Case TextBox.TextAlign
+            Select Case Me.TextAlignment
                 Case HorizontalAlignment.Right
                     ' Far alignment ends the text at the right edge less 4, e.g. X=100,
                     ' Width=60 ends at 156. Other alignments start 4 in from the left. Both
                     ' sit 2 down.
                     g.DrawString(strTmp, _
-                      Me.DataGridTableStyle.DataGrid.Font, _
+                      cellFont, _
                         foreBrush, bounds.X + bounds.Width - 4!, bounds.Y + 2!, _
                        strFormat)
                 Case Else
                     g.DrawString(strTmp, _
-                      Me.DataGridTableStyle.DataGrid.Font, _
+                      cellFont, _
                         foreBrush, bounds.X + 4!, bounds.Y + 2!, _
                        strFormat)
             End Select
+            cellFont.Dispose()
+            strFormat.Dispose()
 
             ' DataView にアクセス
             Dim dataView1 As DataView = cm.List

@@ -259,8 +259,9 @@ Public Class MainForm
 
             For AppState.GameNo = AppState.GameNo To Dgame_end
 
-                ' In trainer and strategy modes, reaching one past TargetGames stops the run
-                ' with a message. GameNo is left at TargetGames + 1.
+                ' In trainer mode, reaching one past TargetGames stops the run with a message.
+                ' GameNo is left at TargetGames + 1. Strategy mode, whose TargetGames is Dlimit,
+                ' ends at the cap above first.
                 If (mSpeaker = "TR" Or mSpeaker = "KA") And AppState.GameNo = AppState.TargetGames + 1 Then
                     MsgBox(CStr(AppState.TargetGames) & "Gまでです。", MsgBoxStyle.Information, "GameEnd")
                     Return
@@ -1139,7 +1140,7 @@ Public Class MainForm
             Else
                 mMonitor.GenerateDigits(10000)
             End If
-            AppState.TargetGames = 7000
+            AppState.TargetGames = Dlimit
             AppState.PlayNo = 0
             AppState.PlayerTotal = 0
             AppState.RivalTotal = 0
@@ -1338,6 +1339,7 @@ Public Class MainForm
                 AppState.LastBonusGame = 0
                 AppState.BonusGameCount = 0
                 AppState.BonusMedals = 0
+                AppState.Engine.ClearCounts()
                 mHitCnt = 0
                 AppState.PlayerTotal = 0
                 AppState.RivalTotal = 0

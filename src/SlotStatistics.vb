@@ -122,6 +122,8 @@ Public Class SlotStatistics
         Catch ex As Exception
             Dim errorFlag
             errorFlag = 1
+            ' The caller reports it: the ByRef results would otherwise be the last spin's.
+            Throw
         End Try
 
     End Sub
@@ -158,8 +160,12 @@ Public Class SlotStatistics
 
         'style 全体初期化
         Array.Clear(Slots, 0, Slots.Length)
-        ' Only Slots is reset. The name lists keep entries from any earlier load, and IndexOf
-        ' finds the first match.
+        ' The name lists are filled anew, so a second load does not keep the first one's names.
+        PlayerNames.Clear()
+        ConfigNames.Clear()
+        MachineNames.Clear()
+        PrizeNames.Clear()
+        _prizeValues.Clear()
         fileNo = FreeFile()
 
         'style CSV読み込み 型式ごとに最大row回
@@ -180,7 +186,8 @@ Public Class SlotStatistics
         FileClose(fileNo)
 
         'FALS用
-        RecordCount = row + 1
+        ' Past the 1000th line, row is already one past the last line stored.
+        RecordCount = Math.Min(row + 1, 1000)
 
         'style 型式
         Title = lines(0)

@@ -60,6 +60,32 @@ Public Class EngineTests
 
         engine.ClearCounts()
         Assert.Equal(0, engine.MachineHits.Sum() + engine.ConfigHits.Sum() + engine.MachineBonusHits.Sum())
+
+        ' A player the table does not hold is an error, not a repeat of the last spin.
+        engine.CurrentPlayer = "Z"
+        Assert.ThrowsAny(Of Exception)(Sub() engine.RecordSpin(1, role, bonus, payout))
+    End Sub
+
+    <Fact>
+    Public Sub ALaterTableReplacesTheNamesAndIsReadToItsThousandthLine()
+        Dim engine As SlotStatistics = Loaded()
+        Dim path As String = IO.Path.GetTempFileName()
+        Dim lines As New List(Of String) From {"T", "1,1,1,1", "Q", "9", "R", "BIG", "10"}
+        For record As Integer = 1 To 1100
+            lines.Add(record & ",Q,9,R,,0,0,1,1")
+        Next
+        IO.File.WriteAllLines(path, lines)
+        engine.LoadFile(path)
+
+        Assert.Equal(New Object() {"Q"}, engine.PlayerNames.ToArray())
+        Assert.Equal(10, engine.GetPrizeValue("BIG"))
+        Assert.Equal(1000, engine.RecordCount)
+        Dim filled As Integer = 0
+        For cell As Integer = 0 To 65535
+            If engine.Slots(0, 0, cell) <> "" Then filled += 1
+        Next
+        Assert.Equal(993, filled)
+        IO.File.Delete(path)
     End Sub
 
     <Fact>

@@ -17,6 +17,8 @@ Public Class MenuTests
             Assert.Equal(6, odds.Rows.Count)
             Assert.Equal(New Object() {"1", "1/287.43", "1/455.11", "1/6.489", "1/33.574"}, odds.Rows(0).ItemArray)
             Assert.Equal(New Object() {"6", "1/268.59", "1/268.59", "1/6.183", "1/33.032"}, odds.Rows(5).ItemArray)
+            ' The columns' tag table has a row for each row shown.
+            Assert.Equal(6, CType(table.OddsGrid.TableStyles(0).GridColumnStyles(0), HighlightTextColumn).Table.Rows.Count)
             table.Close()
         End Using
     End Sub

@@ -15,6 +15,13 @@ Public Class StrategyTests
             Assert.Contains("未登録", form.RivalGrid.CaptionText)
             Assert.Equal(2, AppState.PlayNo)
             Assert.Equal(1, AppState.GameNo)
+
+            ' Played on to the 8000-game cap, the machine is recorded as a finished run.
+            For press As Integer = 1 To 9
+                form.KatAdd1000Button.PerformClick()
+            Next
+            form.NextMachineButton.PerformClick()
+            Assert.Equal(New Object() {8000L, "完走"}, form._database.QueryTable("SELECT GNO, REASON FROM KAT WHERE PNO=2").Rows(0).ItemArray)
             Assert.Empty(Boxes)
         End Using
     End Sub
@@ -92,6 +99,9 @@ Public Class StrategyTests
     Public Sub TheBatchCheckRecordsSixThousandMachines()
         Using form As MainForm = StartMain()
             Assert.True(form.LoopButton.Visible)
+            ' The first machine starts from its own counts, not those of a simulation before it.
+            form.GameCountBox.Text = "10000"
+            form.StartButton.PerformClick()
             form.LoopButton.PerformClick()
             Assert.Equal(6000L, form._sqlRecorder.ExecuteScalar("SELECT COUNT(*) FROM KAT WHERE PLAYER='P'"))
             Assert.Equal(0L, form._database.QueryScalar("SELECT COUNT(*) FROM KAT"))
