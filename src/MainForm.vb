@@ -70,7 +70,7 @@ Public Class MainForm
     ''' Form Load: show the terms dialog, run the license check, load engine data, seed the
     ''' generator and fill the three grids.
     ''' </summary>
-    Private Sub DStartgotwImage(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim WinFog1UC As New TermsForm()
 
@@ -83,7 +83,7 @@ Public Class MainForm
                 Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             End If
             ' Every chart redraw goes through this painter, so it must exist before the first
-            ' dispPin or Paint that draws.
+            ' UpdateDisplay or Paint that draws.
             mPainter = New ChartPainter(Me.CreateGraphics())
             check()
 
@@ -98,7 +98,7 @@ Public Class MainForm
             AppState.Engine.LoadFile(".\data\JugEX.dat")
             '----- 乱数初期化
             Randomize()
-            ' Base seed from 0 to 9999. DsimuRoop adds PlayNo to it, so each play number
+            ' Base seed from 0 to 9999. PlayGames adds PlayNo to it, so each play number
             ' replays its own sequence within this session.
             AppState.SeedBase = CInt(Rnd() * 10000)
 
@@ -122,9 +122,9 @@ Public Class MainForm
             '----- シミュレートのデフォルト設定
             AppState.PlayNo = 0
 
-            CdispDataGrid1()      ' DataGrid1（履歴）の読み込み
-            CdispDataGrid2()      ' DataGrid2（Player）の読み込み
-            CdispDataGrid3()      ' DataGrid3（勝男くん）の読み込み
+            ShowHistoryGrid()      ' DataGrid1（履歴）の読み込み
+            ShowPlayerGrid()      ' DataGrid2（Player）の読み込み
+            ShowRivalGrid()      ' DataGrid3（勝男くん）の読み込み
 
             LoopButton.Visible = AppState.DebugMode
 
@@ -141,7 +141,7 @@ Public Class MainForm
 
     End Sub
 
-    Private Sub GamestartButton1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartButton.Click
+    Private Sub StartButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartButton.Click
         '----------------------------------------------------
         '   機能    : シミュレーションを開始する 
         '----------------------------------------------------
@@ -152,11 +152,11 @@ Public Class MainForm
 
             '----- メイン処理
             AppState.Engine.RivalMode = False
-            ' DsimuStart sets up a fresh machine itself through DyokuJug0, so every Start
+            ' RunSimulation sets up a fresh machine itself through StartMachine, so every Start
             ' begins at game 1 with 0 medals.
-            DsimuStart()
+            RunSimulation()
             AppState.QuietMode = False
-            dispPin()
+            UpdateDisplay()
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
             Me.Refresh()    ' メインウィンドウを再描画する
@@ -175,7 +175,7 @@ Public Class MainForm
     ''' Simulate mode: runs the number of games typed in, on the setting chosen in the combo
     ''' box.
     ''' </summary>
-    Private Sub DsimuStart()
+    Private Sub RunSimulation()
         '----------------------------------------------------
         '   機能    : 指定ゲーム数のシミュレーションを行う
         '----------------------------------------------------
@@ -191,19 +191,19 @@ Public Class MainForm
             mSpeaker = "SIM"
             Dbairitu = CInt(SettingCombo.SelectedValue)
             AppState.TargetGames = CInt(GameCountBox.Text)
-            ' Sets the display step used by dispPin. "8000" has 4 digits, giving 1000, so the
+            ' Sets the display step used by UpdateDisplay. "8000" has 4 digits, giving 1000, so the
             ' screen updates every 100 games.
             Dchannel = CInt(10 ^ (GameCountBox.Text.Length - 1))
             AppState.SaveLog = DetailLogCheckBox.Checked
-            ' This also raises PlayNo by one, which changes the seed DsimuRoop uses.
-            DyokuJug0(Dbairitu)
+            ' This also raises PlayNo by one, which changes the seed PlayGames uses.
+            StartMachine(Dbairitu)
 
             Me.Refresh()    ' メインウィンドウを再描画する
 
             mPainter.DrawAmplitudeChart(True)
             mPainter.DrawStatusGrid()
             '----- Simulation処理
-            DsimuRoop(1, AppState.TargetGames)
+            PlayGames(1, AppState.TargetGames)
 
             '----- Simulationに基づく出力
             If AppState.SaveLog Then DsimuDataSave()
@@ -220,7 +220,7 @@ Public Class MainForm
     ''' as its counter. After a full run GameNo is one past the last game played, so the next
     ''' call carries on from there.
     ''' </summary>
-    Private Sub DsimuRoop(ByVal Dgame_st As Integer, ByVal Dadd_game As Integer)
+    Private Sub PlayGames(ByVal Dgame_st As Integer, ByVal Dadd_game As Integer)
         '----------------------------------------------------
         '   機能     : メイン処理
         '   説明     : 現在のゲーム数から指定ゲーム数だけ回す
@@ -358,7 +358,7 @@ Public Class MainForm
                     ' Bonus games cost 1 medal each here, where normal games cost 3.
                     RunBonusSequence(DhasuYaku, 1)
 
-                    dispPin()
+                    UpdateDisplay()
 
                 End If
 
@@ -368,7 +368,7 @@ Public Class MainForm
                 '----- 立ち回りであれば、移動の判定をする
                 If mSpeaker = "KA" And Not mMonitor._reported Then
                     ' Checked only until the first report. After that it stays off until
-                    ' DyokuJug0 clears _reported for the next machine.
+                    ' StartMachine clears _reported for the next machine.
                     mMonitor.CheckAlerts()
 
                     '----- 移動フラグが設定されていれば、ループを中止する
@@ -379,7 +379,7 @@ Public Class MainForm
                 End If
 
                 ' Probabilities are refreshed every 100 games up to 10000. This comes before
-                ' dispPin so that the display on the same game shows the new values.
+                ' UpdateDisplay so that the display on the same game shows the new values.
                 If AppState.GameNo <= 10000 And AppState.GameNo Mod 100 = 0 Then
 
                     '---- 設定確率を更新する
@@ -387,7 +387,7 @@ Public Class MainForm
 
                 End If
 
-                If AppState.GameNo Mod 100 = 0 Then dispPin()
+                If AppState.GameNo Mod 100 = 0 Then UpdateDisplay()
 
             Next
 
@@ -525,7 +525,7 @@ Public Class MainForm
     ''' Updates the screen only on the step games, unless QuietMode is on. The probability table
     ''' changes only every 100 games up to 10000.
     ''' </summary>
-    Private Sub dispPin()
+    Private Sub UpdateDisplay()
         '-------------------------------------------------------------------------------
         '   機能    : 表示を更新する
         '   説明    : ゲーム数・メダル数・ボーナス/小役・設定確率の表示
@@ -546,13 +546,13 @@ Public Class MainForm
                 BigCountBox.Text = CStr(AppState.Engine.ConfigHits(0))
                 RegCountBox.Text = CStr(AppState.Engine.ConfigHits(1))
                 ' A zero count makes the division give infinity or NaN instead of throwing.
-                ' dConv blanks the text those format to.
-                BigRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.ConfigHits(0) * 1.0, "0.0"))
-                RegRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.ConfigHits(1) * 1.0, "0.0"))
+                ' BlankInvalidRate blanks the text those format to.
+                BigRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.ConfigHits(0) * 1.0, "0.0"))
+                RegRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.ConfigHits(1) * 1.0, "0.0"))
                 GrapeCountBox.Text = CStr(AppState.Engine.MachineHits(1))
                 CherryCountBox.Text = CStr(AppState.Engine.MachineHits(2))
-                GrapeRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.MachineHits(1) * 1.0, "0.00"))
-                CherryRateBox.Text = dConv(Format(AppState.GameNo * 1.0 / AppState.Engine.MachineHits(2) * 1.0, "0.00"))
+                GrapeRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.MachineHits(1) * 1.0, "0.00"))
+                CherryRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.MachineHits(2) * 1.0, "0.00"))
                 ' Payout rate in percent of medals bet. 1000 games at +150 medals gives (3000
                 ' + 150) * 100 / 3000 = 105.00.
                 RateTextBox.Text = Format((AppState.GameNo * 3.0 + AppState.Medals) * 100.0 / (AppState.GameNo * 3.0), "0.00")
@@ -666,7 +666,7 @@ Public Class MainForm
     ''' Turns the text of an infinite or NaN rate into an empty string. Any other value is
     ''' returned as text.
     ''' </summary>
-    Private Function dConv(ByVal str As Object) As String
+    Private Function BlankInvalidRate(ByVal str As Object) As String
         '-------------------------------------------------------------------------------
         '   機能    : 変換用（無限大・非数値は空文字にする）
         '-------------------------------------------------------------------------------
@@ -689,7 +689,7 @@ Public Class MainForm
     ''' Trainer mode: starts a new hidden machine with a random setting. The score for the guess
     ''' starts at 100 points.
     ''' </summary>
-    Private Sub GamestartButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextGameButton.Click
+    Private Sub NextGameButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextGameButton.Click
         '----------------------------------------------------
         '   機能    : 設定推測トレーナの次のゲームをスタート 
         '----------------------------------------------------
@@ -704,7 +704,7 @@ Public Class MainForm
             Add1000Button.Enabled = True
             ProbabilityGroup.Visible = True
             Dim DpNoMaxSelectSql As String = "SELECT MAX(PNO) FROM GAME "
-            ' DyokuJug0 below adds one, so the new play is numbered one past the highest PNO
+            ' StartMachine below adds one, so the new play is numbered one past the highest PNO
             ' stored.
             AppState.PlayNo = CInt(_database.QueryScalar(DpNoMaxSelectSql))
 
@@ -734,7 +734,7 @@ Public Class MainForm
                     AppState.Engine.CurrentConfig = CStr(1)
             End Select
 
-            DyokuJug0(CInt(AppState.Engine.CurrentConfig))
+            StartMachine(CInt(AppState.Engine.CurrentConfig))
 
             If Dshift = False Then
                 Setting1Button.BackColor = mold1
@@ -754,7 +754,7 @@ Public Class MainForm
 
             End If
 
-            CdispDataGrid1()        ' 履歴の更新
+            ShowHistoryGrid()        ' 履歴の更新
             ' Clears the medal graph data from the previous machine.
             Array.Clear(AppState.MedalHistory, 0, AppState.MedalHistory.Length)
 
@@ -769,7 +769,7 @@ Public Class MainForm
     ''' Deletes every trainer play with PNO above 0 and disables the guess buttons until
     ''' NextGame is pressed.
     ''' </summary>
-    Private Sub GamestartButton2_Click3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetHistoryButton.Click
+    Private Sub ResetHistoryButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetHistoryButton.Click
         '----------------------------------------------------
         '   機能    : 設定推測トレーナの履歴をリセットする
         '----------------------------------------------------
@@ -789,9 +789,9 @@ Public Class MainForm
                 DheaderdelSql = "DELETE FROM GAME WHERE PNO>0"
                 _database.ExecuteNonQuery(DheaderdelSql)
 
-                dispPin()
+                UpdateDisplay()
 
-                CdispDataGrid1()        ' 履歴の更新
+                ShowHistoryGrid()        ' 履歴の更新
 
                 SpinCountBox.Text = "0"
                 AverageScoreBox.Text = "0.0"
@@ -822,16 +822,16 @@ Public Class MainForm
     ''' Shared by the trainer and strategy panels. Dchannel becomes 100, so the display step is
     ''' 10 games.
     ''' </summary>
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add100Button.Click, KatAdd100Button.Click
+    Private Sub Add100Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add100Button.Click, KatAdd100Button.Click
         '----------------------------------------------------
         '   機能    : +100ボタン
         '----------------------------------------------------
 
         Try
             Dchannel = 100
-            ' Unregistered: the rival move check in DsimuRoop is skipped.
+            ' Unregistered: the rival move check in PlayGames is skipped.
             If _licenseStatus = 323 Then mMonitor._reported = True
-            DsimuRoop(1, Dchannel)
+            PlayGames(1, Dchannel)
             Dti = Dti - 1
             If mSpeaker = "TR" Then
                 SpinCountBox.Text = CStr(Dti)
@@ -865,7 +865,7 @@ Public Class MainForm
     ''' <summary>
     ''' As the +100 handler, with 500 games and a cost of 5 points.
     ''' </summary>
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add500Button.Click, KatAdd500Button.Click
+    Private Sub Add500Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add500Button.Click, KatAdd500Button.Click
         '----------------------------------------------------
         '   機能    : +500ボタン
         '----------------------------------------------------
@@ -873,7 +873,7 @@ Public Class MainForm
         Try
             Dchannel = 500
             If _licenseStatus = 323 Then mMonitor._reported = True
-            DsimuRoop(1, Dchannel)
+            PlayGames(1, Dchannel)
             Dti = Dti - 5
             If mSpeaker = "TR" Then
                 SpinCountBox.Text = CStr(Dti)
@@ -907,7 +907,7 @@ Public Class MainForm
     ''' <summary>
     ''' As the +100 handler, with 1000 games and a cost of 10 points.
     ''' </summary>
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add1000Button.Click, KatAdd1000Button.Click
+    Private Sub Add1000Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add1000Button.Click, KatAdd1000Button.Click
         '----------------------------------------------------
         '   機能    : +1000ボタン
         '----------------------------------------------------
@@ -915,7 +915,7 @@ Public Class MainForm
         Try
             Dchannel = 1000
             If _licenseStatus = 323 Then mMonitor._reported = True
-            DsimuRoop(1, Dchannel)
+            PlayGames(1, Dchannel)
             Dti = Dti - 10
             If mSpeaker = "TR" Then
                 SpinCountBox.Text = CStr(Dti)
@@ -952,7 +952,7 @@ Public Class MainForm
     ''' Shows the true setting in red, scores the guess and stores a GAME row. Only the first
     ''' guess counts, because all six buttons are disabled afterwards.
     ''' </summary>
-    Private Sub Button40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Setting1Button.Click, Setting2Button.Click, Setting3Button.Click, Setting4Button.Click, Setting5Button.Click, Setting6Button.Click
+    Private Sub SettingButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Setting1Button.Click, Setting2Button.Click, Setting3Button.Click, Setting4Button.Click, Setting5Button.Click, Setting6Button.Click
         '----------------------------------------------------
         '   機能     : 予想した設定を登録し、正解を表示する
         '   説明     : 正解なら得点を総得点に加える
@@ -1017,7 +1017,7 @@ Public Class MainForm
             Else
                 AverageScoreBox.Text = "0.0"
             End If
-            CdispDataGrid1()        ' DataGrid1（履歴）の更新
+            ShowHistoryGrid()        ' DataGrid1（履歴）の更新
         Catch Dyoriget6ex As Exception
             DExceptionWrite(Dyoriget6ex)
         End Try
@@ -1029,7 +1029,7 @@ Public Class MainForm
     ''' Loads the trainer history newest first. The six headers follow the GAME column order
     ''' used in the insert above.
     ''' </summary>
-    Private Sub CdispDataGrid1()
+    Private Sub ShowHistoryGrid()
         '-------------------------------------------------------------------------------
         '   機能    : 履歴用データグリッド
         '-------------------------------------------------------------------------------
@@ -1070,7 +1070,7 @@ Public Class MainForm
         End Try
     End Sub
 
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub MainForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         '----------------------------------------------------
         '   機能     : 区切り線とグラフを描画する
         '   説明     : フォームがPaintされるたびに呼び出される
@@ -1094,7 +1094,7 @@ Public Class MainForm
         End Try
     End Sub
 
-    Private Sub GamestopMenuItem1_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
+    Private Sub ExitMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
         '----------------------------------------------------
         '   機能    : ゲームを終了する
         '----------------------------------------------------
@@ -1103,7 +1103,7 @@ Public Class MainForm
 
     End Sub
 
-    Private Sub suiteiMenuItem1_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProbabilityTableMenuItem.Click
+    Private Sub ProbabilityTableMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProbabilityTableMenuItem.Click
         '----------------------------------------------------
         '   機能    : MENU 確率表
         '----------------------------------------------------
@@ -1122,7 +1122,7 @@ Public Class MainForm
     ''' Strategy mode: resumes from the last KAT play, if there is one. The machine setting is
     ''' taken from the monitor's digit list, indexed by PlayNo.
     ''' </summary>
-    Private Sub SetButton22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GameStartButton.Click
+    Private Sub GameStartButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GameStartButton.Click
         '----------------------------------------------------
         '   機能    : 立ち回りシミュレータを開始する
         '----------------------------------------------------
@@ -1169,7 +1169,7 @@ Public Class MainForm
             Else
                 ChartButton.Enabled = False
             End If
-            DyokuJug0(CInt(mMonitor._digits(AppState.PlayNo)))
+            StartMachine(CInt(mMonitor._digits(AppState.PlayNo)))
             GameStartButton.Enabled = False
             KatAdd100Button.Enabled = True
             KatAdd500Button.Enabled = True
@@ -1177,8 +1177,8 @@ Public Class MainForm
             NextMachineButton.Enabled = True
             ChartButton.Enabled = False
             Me.ProbabilityGroup.Visible = True
-            CdispDataGrid2()
-            CdispDataGrid3()
+            ShowPlayerGrid()
+            ShowRivalGrid()
             mMonitor._reported = False
             ' Unregistered: the rival loop in FinishKatSession ends at once.
             If _licenseStatus = 323 Then mMonitor._reported = True         '未登録なら勝男くんは動かない
@@ -1187,7 +1187,7 @@ Public Class MainForm
         End Try
     End Sub
 
-    Private Sub GamenextButton22_Click3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextMachineButton.Click
+    Private Sub NextMachineButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextMachineButton.Click
         '----------------------------------------------------
         '   機能    : 「次の台へ」ボタン
         '----------------------------------------------------
@@ -1242,7 +1242,7 @@ Public Class MainForm
                 _database.ExecuteNonQuery(DstrmoveqSql)  'データーinsert
             End If
 
-            CdispDataGrid2()
+            ShowPlayerGrid()
 
             NextMachineButton.Enabled = False
 
@@ -1258,17 +1258,17 @@ Public Class MainForm
 
                 Dchannel = 1000
 
-                DsimuRoop(1, Dchannel)
+                PlayGames(1, Dchannel)
 
                 kai1 = kai1 + 1
             Loop While kai1 <= 10
             mMonitor._reported = False
             mMonitor._status = "P"
             If AppState.QuietMode = False Then
-                CdispDataGrid3()
+                ShowRivalGrid()
                 Me.Refresh()
             End If
-            DyokuJug0(CInt(mMonitor._digits(AppState.PlayNo)))
+            StartMachine(CInt(mMonitor._digits(AppState.PlayNo)))
         Catch Dyoriget6ex As Exception
             DExceptionWrite(Dyoriget6ex)
         End Try
@@ -1278,7 +1278,7 @@ Public Class MainForm
     ''' Starts a machine: raises PlayNo by one, sets the setting, and clears every per-machine
     ''' counter and the monitor flags. Callers must not raise PlayNo themselves.
     ''' </summary>
-    Private Sub DyokuJug0(ByVal imods As Int32)
+    Private Sub StartMachine(ByVal setting As Int32)
         '----------------------------------------------------
         '   機能     : 台を初期化する
         '   説明     : 設定を決めて、ゲーム数・メダル数・履歴をクリアする
@@ -1286,7 +1286,7 @@ Public Class MainForm
 
         Try
             AppState.PlayNo += 1
-            AppState.Engine.CurrentConfig = CStr(imods)
+            AppState.Engine.CurrentConfig = CStr(setting)
 
             AppState.Engine.ClearCounts()
 
@@ -1350,9 +1350,9 @@ Public Class MainForm
                     AppState.MissStreak = 0
                     Dchannel = 100
                     ' The setting is set directly here. The reset of counters comes from
-                    ' DyokuJug0 at the end of FinishKatSession.
+                    ' StartMachine at the end of FinishKatSession.
                     AppState.Engine.CurrentConfig = CStr(mMonitor._digits(kai1))
-                    DsimuRoop(1, Dchannel)
+                    PlayGames(1, Dchannel)
                     FinishKatSession()
                 Next
                 Beep()
@@ -1366,7 +1366,7 @@ Public Class MainForm
         End Try
     End Sub
 
-    Private Sub CdispDataGrid2()
+    Private Sub ShowPlayerGrid()
         '-------------------------------------------------------------------------------
         '   機能    : Playerデータグリッド
         '-------------------------------------------------------------------------------
@@ -1413,7 +1413,7 @@ Public Class MainForm
     ''' Loads the rival's rows, newest first. When unregistered, only the caption changes and no
     ''' rows are loaded.
     ''' </summary>
-    Private Sub CdispDataGrid3()
+    Private Sub ShowRivalGrid()
         '-------------------------------------------------------------------------------
         '   機能    : 勝男くんデータグリッド
         '-------------------------------------------------------------------------------
@@ -1471,7 +1471,7 @@ Public Class MainForm
     ''' Deletes every strategy row for both player and rival, from the same store
     ''' FinishKatSession writes to.
     ''' </summary>
-    Private Sub SetButton20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KatResetHistoryButton.Click
+    Private Sub KatResetHistoryButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KatResetHistoryButton.Click
         '----------------------------------------------------
         '   機能    : 立ち回りの履歴削除処理
         '----------------------------------------------------
@@ -1492,8 +1492,8 @@ Public Class MainForm
                 AppState.PlayerTotal = 0
                 AppState.RivalTotal = 0
                 GameStartButton.Enabled = True
-                CdispDataGrid2()        ' DataGrid2（Player）の更新
-                CdispDataGrid3()        ' DataGrid3（勝男くん）の更新
+                ShowPlayerGrid()        ' DataGrid2（Player）の更新
+                ShowRivalGrid()        ' DataGrid3（勝男くん）の更新
             End If
 
         Catch Dyoriget6ex As Exception
@@ -1591,7 +1591,7 @@ Public Class MainForm
 
     End Function
 
-    Private Sub GetsMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegistrationMenuItem.Click
+    Private Sub RegistrationMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegistrationMenuItem.Click
         '------------------------------------------------------------
         '   機能    : MENU シェアウェア登録
         '------------------------------------------------------------
@@ -1603,7 +1603,7 @@ Public Class MainForm
         End Try
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RandomSeedMenuItem.Click
+    Private Sub RandomSeedMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RandomSeedMenuItem.Click
         '----------------------------------------------------
         '   機能    : 乱数シード設定用モーダルを立ち上げる
         '----------------------------------------------------
@@ -1615,7 +1615,7 @@ Public Class MainForm
         End Try
     End Sub
 
-    Private Sub Version(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
+    Private Sub AboutMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
         '------------------------------------------------------------
         '   機能    : MENU　バージョン情報
         '------------------------------------------------------------
@@ -1628,7 +1628,7 @@ Public Class MainForm
         End Try
     End Sub
 
-    Private Sub setuMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExplanationMenuItem.Click
+    Private Sub ExplanationMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExplanationMenuItem.Click
         '------------------------------------------------------------
         '   機能    : MENU 解説（マニュアルを開く）
         '------------------------------------------------------------

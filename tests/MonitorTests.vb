@@ -12,7 +12,7 @@ Public Class MonitorTests
         _form._licenseStatus = 114
         _monitor = New SessionMonitor(_form, 100)
         _monitor._combinedProbabilities = New ArrayList(New Double() {10, 10, 20, 20, 20, 20})
-        ' A machine in play, as DyokuJug0 leaves it.
+        ' A machine in play, as StartMachine leaves it.
         AppState.Engine.CurrentConfig = "3"
         AppState.Engine.ClearCounts()
         AppState.Medals = 0
