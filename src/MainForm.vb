@@ -7,26 +7,24 @@ Public Class MainForm
     '----- 定数
     Private Const Dlimit As Integer = 8000
 
-    Private mSpeaker As String
-    Private mtotalr As Integer
+    Private mMode As String
+    Private mTotalScore As Integer
     Private mHitCnt As Integer
     Private mBackCnt As Integer
-    Private Dti As Integer
-    Private Dsouset As Integer
-    Private Dgogei As Integer
-    Private Dchannel As Integer
+    Private mPoints As Integer
+    Private mGameStep As Integer
     ''' <summary>
     ''' _database decodes this at construction, so it must stay declared above _database. VB
     ''' runs field initializers in textual order.
     ''' </summary>
     Private mKeyCode As String = "ENCODED_DB_PASSWORD"
 
-    Private mold1 As Color
-    Private Dshift As Boolean = False
-    Private Dbind As GridFormatter = New GridFormatter()
-    Private Dbind2 As GridFormatter = New GridFormatter()
-    Private Dbind3 As GridFormatter = New GridFormatter()
-    Private Dalist As ArrayList = New ArrayList()
+    Private mDefaultButtonColor As Color
+    Private mGuessMade As Boolean = False
+    Private mHistoryFormatter As GridFormatter = New GridFormatter()
+    Private mPlayerFormatter As GridFormatter = New GridFormatter()
+    Private mRivalFormatter As GridFormatter = New GridFormatter()
+    Private mSettingList As ArrayList = New ArrayList()
 
     Private Dbuf As System.Text.StringBuilder = New System.Text.StringBuilder()
     Public _statusText As String = ""
@@ -103,21 +101,21 @@ Public Class MainForm
             AppState.SeedBase = CInt(Rnd() * 10000)
 
             '----- 設定モードの選択
-            Dalist.Add("6")
-            Dalist.Add("5")
-            Dalist.Add("4")
-            Dalist.Add("3")
-            Dalist.Add("2")
-            Dalist.Add("1")
+            mSettingList.Add("6")
+            mSettingList.Add("5")
+            mSettingList.Add("4")
+            mSettingList.Add("3")
+            mSettingList.Add("2")
+            mSettingList.Add("1")
             ' The list runs from 6 down to 1, so SelectedValue is the setting as a string.
-            SettingCombo.DataSource = Dalist
+            SettingCombo.DataSource = mSettingList
 
             '----- 初期化
             GameCountBox.Text = CStr(8000)
 
             ' The default button colour, kept so the guess buttons can be set back after one
             ' is painted red.
-            mold1 = StartButton.BackColor
+            mDefaultButtonColor = StartButton.BackColor
 
             '----- シミュレートのデフォルト設定
             AppState.PlayNo = 0
@@ -188,12 +186,12 @@ Public Class MainForm
 
             '----- 初期条件の取得
 
-            mSpeaker = "SIM"
+            mMode = "SIM"
             Dbairitu = CInt(SettingCombo.SelectedValue)
             AppState.TargetGames = CInt(GameCountBox.Text)
             ' Sets the display step used by UpdateDisplay. "8000" has 4 digits, giving 1000, so the
             ' screen updates every 100 games.
-            Dchannel = CInt(10 ^ (GameCountBox.Text.Length - 1))
+            mGameStep = CInt(10 ^ (GameCountBox.Text.Length - 1))
             AppState.SaveLog = DetailLogCheckBox.Checked
             ' This also raises PlayNo by one, which changes the seed PlayGames uses.
             StartMachine(Dbairitu)
@@ -245,7 +243,7 @@ Public Class MainForm
             Dgame_end = AppState.GameNo + Dadd_game - 1
 
             '----- 立ち回りであれば、8000Gまでにする
-            If mSpeaker = "KA" And Dgame_end > Dlimit Then
+            If mMode = "KA" And Dgame_end > Dlimit Then
                 ' After game 8000 every further call in this mode plays no games at all.
                 Dgame_end = Dlimit
             End If
@@ -262,7 +260,7 @@ Public Class MainForm
                 ' In trainer mode, reaching one past TargetGames stops the run with a message.
                 ' GameNo is left at TargetGames + 1. Strategy mode, whose TargetGames is Dlimit,
                 ' ends at the cap above first.
-                If (mSpeaker = "TR" Or mSpeaker = "KA") And AppState.GameNo = AppState.TargetGames + 1 Then
+                If (mMode = "TR" Or mMode = "KA") And AppState.GameNo = AppState.TargetGames + 1 Then
                     MsgBox(CStr(AppState.TargetGames) & "Gまでです。", MsgBoxStyle.Information, "GameEnd")
                     Return
                 End If
@@ -366,7 +364,7 @@ Public Class MainForm
                 If AppState.GameNo <= 10000 Then AppState.MedalHistory(AppState.GameNo) = AppState.Medals
 
                 '----- 立ち回りであれば、移動の判定をする
-                If mSpeaker = "KA" And Not mMonitor._reported Then
+                If mMode = "KA" And Not mMonitor._reported Then
                     ' Checked only until the first report. After that it stays off until
                     ' StartMachine clears _reported for the next machine.
                     mMonitor.CheckAlerts()
@@ -538,7 +536,7 @@ Public Class MainForm
             If AppState.QuietMode Then Exit Sub
 
             '表示フラグのセット
-            If AppState.GameNo Mod (Dchannel / 10) = 0 Or AppState.GameNo Mod 10000 = 0 Or AppState.GameNo = AppState.TargetGames Then dispFlag = True
+            If AppState.GameNo Mod (mGameStep / 10) = 0 Or AppState.GameNo Mod 10000 = 0 Or AppState.GameNo = AppState.TargetGames Then dispFlag = True
 
             If dispFlag Then
                 GameNumberBox.Text = CStr(AppState.GameNo)
@@ -566,7 +564,7 @@ Public Class MainForm
                     MedalEstimateBox.Text = CStr(0)
                 End If
 
-                If mSpeaker = "KA" And AppState.QuietMode = False Then
+                If mMode = "KA" And AppState.QuietMode = False Then
                     PlayerTotalBox.Text = CStr(AppState.PlayerTotal)
                     RivalTotalBox.Text = CStr(AppState.RivalTotal)
                     ' The results chart needs at least 20 plays.
@@ -695,8 +693,8 @@ Public Class MainForm
         '----------------------------------------------------
 
         Try
-            mSpeaker = "TR"
-            Dshift = False
+            mMode = "TR"
+            mGuessMade = False
             AppState.Engine.RivalMode = False
             NextGameButton.Enabled = False
             Add100Button.Enabled = True
@@ -711,12 +709,12 @@ Public Class MainForm
             '----- 総得点の取得
             Dim DtotalsGameSelectSql As String = "SELECT TOTAL FROM GAME WHERE PNO=" & CStr(AppState.PlayNo)
             ' The running total comes from the latest stored play.
-            mtotalr = CInt(_database.QueryScalar(DtotalsGameSelectSql))
+            mTotalScore = CInt(_database.QueryScalar(DtotalsGameSelectSql))
             AppState.TargetGames = 8000
 
             '----- 得点の初期値をコントロールに置く
-            Dti = 100
-            SpinCountBox.Text = CStr(Dti)
+            mPoints = 100
+            SpinCountBox.Text = CStr(mPoints)
 
             ' 台の設定を決める
             Select Case CInt(Int(Rnd() * 30))
@@ -736,14 +734,14 @@ Public Class MainForm
 
             StartMachine(CInt(AppState.Engine.CurrentConfig))
 
-            If Dshift = False Then
-                Setting1Button.BackColor = mold1
-                Setting2Button.BackColor = mold1
-                Setting3Button.BackColor = mold1
+            If mGuessMade = False Then
+                Setting1Button.BackColor = mDefaultButtonColor
+                Setting2Button.BackColor = mDefaultButtonColor
+                Setting3Button.BackColor = mDefaultButtonColor
 
-                Setting4Button.BackColor = mold1
-                Setting5Button.BackColor = mold1
-                Setting6Button.BackColor = mold1
+                Setting4Button.BackColor = mDefaultButtonColor
+                Setting5Button.BackColor = mDefaultButtonColor
+                Setting6Button.BackColor = mDefaultButtonColor
 
                 Setting1Button.Enabled = True
                 Setting2Button.Enabled = True
@@ -784,7 +782,7 @@ Public Class MainForm
                 AppState.PlayNo = 0
                 AppState.Medals = 0
 
-                mtotalr = 0
+                mTotalScore = 0
 
                 DheaderdelSql = "DELETE FROM GAME WHERE PNO>0"
                 _database.ExecuteNonQuery(DheaderdelSql)
@@ -796,13 +794,13 @@ Public Class MainForm
                 SpinCountBox.Text = "0"
                 AverageScoreBox.Text = "0.0"
 
-                Setting1Button.BackColor = mold1
-                Setting2Button.BackColor = mold1
-                Setting3Button.BackColor = mold1
+                Setting1Button.BackColor = mDefaultButtonColor
+                Setting2Button.BackColor = mDefaultButtonColor
+                Setting3Button.BackColor = mDefaultButtonColor
 
-                Setting4Button.BackColor = mold1
-                Setting5Button.BackColor = mold1
-                Setting6Button.BackColor = mold1
+                Setting4Button.BackColor = mDefaultButtonColor
+                Setting5Button.BackColor = mDefaultButtonColor
+                Setting6Button.BackColor = mDefaultButtonColor
 
                 Setting1Button.Enabled = False
                 Setting2Button.Enabled = False
@@ -819,7 +817,7 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Shared by the trainer and strategy panels. Dchannel becomes 100, so the display step is
+    ''' Shared by the trainer and strategy panels. mGameStep becomes 100, so the display step is
     ''' 10 games.
     ''' </summary>
     Private Sub Add100Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Add100Button.Click, KatAdd100Button.Click
@@ -828,26 +826,26 @@ Public Class MainForm
         '----------------------------------------------------
 
         Try
-            Dchannel = 100
+            mGameStep = 100
             ' Unregistered: the rival move check in PlayGames is skipped.
             If _licenseStatus = 323 Then mMonitor._reported = True
-            PlayGames(1, Dchannel)
-            Dti = Dti - 1
-            If mSpeaker = "TR" Then
-                SpinCountBox.Text = CStr(Dti)
+            PlayGames(1, mGameStep)
+            mPoints = mPoints - 1
+            If mMode = "TR" Then
+                SpinCountBox.Text = CStr(mPoints)
             End If
-            If mSpeaker = "KA" Then
+            If mMode = "KA" Then
                 NextMachineButton.Enabled = True
                 Me.ProbabilityGroup.Visible = True
             End If
-            If Dshift = False Then
-                Setting1Button.BackColor = mold1
-                Setting2Button.BackColor = mold1
-                Setting3Button.BackColor = mold1
+            If mGuessMade = False Then
+                Setting1Button.BackColor = mDefaultButtonColor
+                Setting2Button.BackColor = mDefaultButtonColor
+                Setting3Button.BackColor = mDefaultButtonColor
 
-                Setting4Button.BackColor = mold1
-                Setting5Button.BackColor = mold1
-                Setting6Button.BackColor = mold1
+                Setting4Button.BackColor = mDefaultButtonColor
+                Setting5Button.BackColor = mDefaultButtonColor
+                Setting6Button.BackColor = mDefaultButtonColor
 
                 Setting1Button.Enabled = True
                 Setting2Button.Enabled = True
@@ -871,25 +869,25 @@ Public Class MainForm
         '----------------------------------------------------
 
         Try
-            Dchannel = 500
+            mGameStep = 500
             If _licenseStatus = 323 Then mMonitor._reported = True
-            PlayGames(1, Dchannel)
-            Dti = Dti - 5
-            If mSpeaker = "TR" Then
-                SpinCountBox.Text = CStr(Dti)
+            PlayGames(1, mGameStep)
+            mPoints = mPoints - 5
+            If mMode = "TR" Then
+                SpinCountBox.Text = CStr(mPoints)
             End If
-            If mSpeaker = "KA" Then
+            If mMode = "KA" Then
                 NextMachineButton.Enabled = True
                 Me.ProbabilityGroup.Visible = True
             End If
-            If Dshift = False Then
-                Setting1Button.BackColor = mold1
-                Setting2Button.BackColor = mold1
-                Setting3Button.BackColor = mold1
+            If mGuessMade = False Then
+                Setting1Button.BackColor = mDefaultButtonColor
+                Setting2Button.BackColor = mDefaultButtonColor
+                Setting3Button.BackColor = mDefaultButtonColor
 
-                Setting4Button.BackColor = mold1
-                Setting5Button.BackColor = mold1
-                Setting6Button.BackColor = mold1
+                Setting4Button.BackColor = mDefaultButtonColor
+                Setting5Button.BackColor = mDefaultButtonColor
+                Setting6Button.BackColor = mDefaultButtonColor
 
                 Setting1Button.Enabled = True
                 Setting2Button.Enabled = True
@@ -913,25 +911,25 @@ Public Class MainForm
         '----------------------------------------------------
 
         Try
-            Dchannel = 1000
+            mGameStep = 1000
             If _licenseStatus = 323 Then mMonitor._reported = True
-            PlayGames(1, Dchannel)
-            Dti = Dti - 10
-            If mSpeaker = "TR" Then
-                SpinCountBox.Text = CStr(Dti)
+            PlayGames(1, mGameStep)
+            mPoints = mPoints - 10
+            If mMode = "TR" Then
+                SpinCountBox.Text = CStr(mPoints)
             End If
-            If mSpeaker = "KA" Then
+            If mMode = "KA" Then
                 NextMachineButton.Enabled = True
                 Me.ProbabilityGroup.Visible = True
             End If
-            If Dshift = False Then
-                Setting1Button.BackColor = mold1
-                Setting2Button.BackColor = mold1
-                Setting3Button.BackColor = mold1
+            If mGuessMade = False Then
+                Setting1Button.BackColor = mDefaultButtonColor
+                Setting2Button.BackColor = mDefaultButtonColor
+                Setting3Button.BackColor = mDefaultButtonColor
 
-                Setting4Button.BackColor = mold1
-                Setting5Button.BackColor = mold1
-                Setting6Button.BackColor = mold1
+                Setting4Button.BackColor = mDefaultButtonColor
+                Setting5Button.BackColor = mDefaultButtonColor
+                Setting6Button.BackColor = mDefaultButtonColor
 
                 Setting1Button.Enabled = True
                 Setting2Button.Enabled = True
@@ -988,9 +986,9 @@ Public Class MainForm
             '-------------------------------------------------
             If tStr = AppState.Engine.CurrentConfig Then
                 ' A correct guess adds the points left. A wrong one records 0.
-                mtotalr = mtotalr + Dti
+                mTotalScore = mTotalScore + mPoints
             Else
-                Dti = 0
+                mPoints = 0
             End If
 
             ' GameNo is one past the last game played, so GameNo - 1 is the number of games
@@ -999,8 +997,8 @@ Public Class MainForm
                 AppState.GameNo - 1 & "," & _
                 tStr & "," & _
                 AppState.Engine.CurrentConfig & "," & _
-                Dti & "," & _
-                mtotalr & ")"
+                mPoints & "," & _
+                mTotalScore & ")"
 
             _database.ExecuteNonQuery(strSql2)
             Setting1Button.Enabled = False
@@ -1010,10 +1008,10 @@ Public Class MainForm
             Setting5Button.Enabled = False
             Setting6Button.Enabled = False
             NextGameButton.Enabled = True
-            Dshift = True
-            SpinCountBox.Text = CStr(Dti)
+            mGuessMade = True
+            SpinCountBox.Text = CStr(mPoints)
             If AppState.PlayNo > 0 Then
-                AverageScoreBox.Text = Format(mtotalr * 1.0 / AppState.PlayNo, "0.0")
+                AverageScoreBox.Text = Format(mTotalScore * 1.0 / AppState.PlayNo, "0.0")
             Else
                 AverageScoreBox.Text = "0.0"
             End If
@@ -1045,7 +1043,7 @@ Public Class MainForm
 
             strSql1 = "SELECT * FROM GAME WHERE PNO>0 ORDER BY PNO DESC"
             dtgrid1 = _database.QueryTable(strSql1) '--- datatableに読み込む
-            Dbind.ResetFromTable(dtgrid1)
+            mHistoryFormatter.ResetFromTable(dtgrid1)
             HistoryGrid.DataSource = dtgrid1
 
             If CType(dtgrid1.Rows, System.Data.DataRowCollection).Count > 12 Then
@@ -1060,8 +1058,8 @@ Public Class MainForm
             headers = New String() {"NO", "Ｇ数", "予想設定", "正解", "得点", "総得点"}
             aligns = New String() {"L", "L", "L", "L", "L", "L"}
             widths = New Integer() {30, 40, 40, 40, 40, 40}
-            Dbind.IsEditable = False
-            Dbind.ApplyTableStyle(HistoryGrid, "GOMI1", headers, aligns, widths)
+            mHistoryFormatter.IsEditable = False
+            mHistoryFormatter.ApplyTableStyle(HistoryGrid, "GOMI1", headers, aligns, widths)
 
             '-------------------------------------------------
 
@@ -1144,7 +1142,7 @@ Public Class MainForm
             AppState.PlayNo = 0
             AppState.PlayerTotal = 0
             AppState.RivalTotal = 0
-            mSpeaker = "KA"
+            mMode = "KA"
 
             AppState.Engine.RivalMode = True
             Dim DyosekiCount As Integer
@@ -1256,9 +1254,9 @@ Public Class MainForm
                     Exit Do
                 End If
 
-                Dchannel = 1000
+                mGameStep = 1000
 
-                PlayGames(1, Dchannel)
+                PlayGames(1, mGameStep)
 
                 kai1 = kai1 + 1
             Loop While kai1 <= 10
@@ -1348,11 +1346,11 @@ Public Class MainForm
                     AppState.GameNo = 1
                     AppState.HitStreak = 0
                     AppState.MissStreak = 0
-                    Dchannel = 100
+                    mGameStep = 100
                     ' The setting is set directly here. The reset of counters comes from
                     ' StartMachine at the end of FinishKatSession.
                     AppState.Engine.CurrentConfig = CStr(mMonitor._digits(kai1))
-                    PlayGames(1, Dchannel)
+                    PlayGames(1, mGameStep)
                     FinishKatSession()
                 Next
                 Beep()
@@ -1384,7 +1382,7 @@ Public Class MainForm
 
             strSql1 = "SELECT PNO,GNO,COIN,TCOIN,CONF,REASON FROM KAT WHERE PLAYER='P' ORDER BY LNO DESC"
             dtgrid2 = _database.QueryTable(strSql1)
-            Dbind2.ResetFromTable(dtgrid2)
+            mPlayerFormatter.ResetFromTable(dtgrid2)
             PlayerGrid.DataSource = dtgrid2
 
             If CType(dtgrid2.Rows, System.Data.DataRowCollection).Count > 12 Then
@@ -1399,8 +1397,8 @@ Public Class MainForm
             headers = New String() {"NO", "Ｇ数", "メダル", "保有数", "設定", "理由"}
             aligns = New String() {"L", "L", "L", "L", "L", "L"}
             widths = New Integer() {28, 37, 37, 38, 38, 52}
-            Dbind2.IsEditable = False
-            Dbind2.ApplyTableStyle(PlayerGrid, "GOMI1", headers, aligns, widths)
+            mPlayerFormatter.IsEditable = False
+            mPlayerFormatter.ApplyTableStyle(PlayerGrid, "GOMI1", headers, aligns, widths)
             '-------------------------------------------------
 
         Catch Dyoriget6ex As Exception
@@ -1437,7 +1435,7 @@ Public Class MainForm
             RivalGrid.CaptionText = "勝男くん"
             strSql1 = "SELECT PNO,GNO,COIN,TCOIN,CONF,REASON FROM KAT WHERE PLAYER='K' ORDER BY LNO DESC"
             dtgrid3 = _database.QueryTable(strSql1)
-            Dbind3.ResetFromTable(dtgrid3)
+            mRivalFormatter.ResetFromTable(dtgrid3)
             RivalGrid.DataSource = dtgrid3
 
             If CType(dtgrid3.Rows, System.Data.DataRowCollection).Count > 12 Then
@@ -1457,8 +1455,8 @@ Public Class MainForm
             headers = New String() {"NO", "Ｇ数", "メダル", "保有数", "設定", "理由"}
             aligns = New String() {"L", "L", "L", "L", "L", "L"}
             widths = New Integer() {28, 37, 37, 38, 38, 52}
-            Dbind3.IsEditable = False
-            Dbind3.ApplyTableStyle(RivalGrid, "GOMI1", headers, aligns, widths)
+            mRivalFormatter.IsEditable = False
+            mRivalFormatter.ApplyTableStyle(RivalGrid, "GOMI1", headers, aligns, widths)
             '-------------------------------------------------
 
         Catch Dyoriget6ex As Exception
