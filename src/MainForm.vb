@@ -133,8 +133,8 @@ Public Class MainForm
             End If
             Me.Refresh()
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -163,8 +163,8 @@ Public Class MainForm
 
             mPainter.DrawStatusGrid()
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -208,8 +208,8 @@ Public Class MainForm
 
             Beep()
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -391,8 +391,8 @@ Public Class MainForm
 
             If AppState.SaveLog Then Dbuf.Append("---- " & CStr(AppState.TargetGames) & "G End----" & vbCrLf)
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -487,8 +487,8 @@ Public Class MainForm
             ' The engine is returned to normal play only here, after the loop ends.
             AppState.Engine.CurrentPlayer = "N"
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -513,8 +513,8 @@ Public Class MainForm
             ' Moving it earlier would target no window.
             Processesnotepad.WaitForInputIdle()
             MoveWindow(Processesnotepad.MainWindowHandle, 300, 10, 300, 600, 1)
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -654,8 +654,8 @@ Public Class MainForm
 
             End If
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -677,8 +677,8 @@ Public Class MainForm
                     Return CStr(str)
             End Select
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
             Exit Function
         End Try
     End Function
@@ -757,8 +757,8 @@ Public Class MainForm
             Array.Clear(AppState.MedalHistory, 0, AppState.MedalHistory.Length)
 
             Me.Refresh()
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -810,8 +810,8 @@ Public Class MainForm
                 Setting6Button.Enabled = False
 
             End If
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -855,8 +855,8 @@ Public Class MainForm
                 Setting6Button.Enabled = True
             End If
             Me.Refresh()
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -897,8 +897,8 @@ Public Class MainForm
                 Setting6Button.Enabled = True
             End If
             Me.Refresh()
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -939,8 +939,8 @@ Public Class MainForm
                 Setting6Button.Enabled = True
             End If
             Me.Refresh()
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1016,8 +1016,8 @@ Public Class MainForm
                 AverageScoreBox.Text = "0.0"
             End If
             ShowHistoryGrid()        ' DataGrid1（履歴）の更新
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1063,8 +1063,8 @@ Public Class MainForm
 
             '-------------------------------------------------
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1087,8 +1087,8 @@ Public Class MainForm
             cTs.Dispose()
             mPainter.DrawAmplitudeChart(True)
             mPainter.DrawStatusGrid()
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1111,8 +1111,8 @@ Public Class MainForm
             DtableForm.StartPosition = FormStartPosition.CenterScreen
             DtableForm.Show()
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1180,8 +1180,8 @@ Public Class MainForm
             mMonitor._reported = False
             ' Unregistered: the rival loop in FinishKatSession ends at once.
             If _licenseStatus = 323 Then mMonitor._reported = True         '未登録なら勝男くんは動かない
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1197,8 +1197,8 @@ Public Class MainForm
             FinishKatSession()
             RivalTotalBox.Text = CStr(AppState.RivalTotal)
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -1267,8 +1267,8 @@ Public Class MainForm
                 Me.Refresh()
             End If
             StartMachine(CInt(mMonitor._digits(AppState.PlayNo)))
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1306,8 +1306,8 @@ Public Class MainForm
             mMonitor._status = "P"
             mMonitor._reported = False
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -1359,8 +1359,8 @@ Public Class MainForm
             Dsound.PlayRepeatedSound(SoundPlayer.SoundKind.Notify, 5)
             AppState.BatchMode = False
             AppState.QuietMode = False
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1401,8 +1401,8 @@ Public Class MainForm
             mPlayerFormatter.ApplyTableStyle(PlayerGrid, "GOMI1", headers, aligns, widths)
             '-------------------------------------------------
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -1459,8 +1459,8 @@ Public Class MainForm
             mRivalFormatter.ApplyTableStyle(RivalGrid, "GOMI1", headers, aligns, widths)
             '-------------------------------------------------
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -1494,8 +1494,8 @@ Public Class MainForm
                 ShowRivalGrid()        ' DataGrid3（勝男くん）の更新
             End If
 
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
 
     End Sub
@@ -1596,8 +1596,8 @@ Public Class MainForm
         Try
             Dim DregForm As RegistrationDialog = New RegistrationDialog()
             DregForm.ShowDialog(Me)
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1608,8 +1608,8 @@ Public Class MainForm
         Try
             Dim DseedForm As RandomSeedDialog = New RandomSeedDialog()
             DseedForm.ShowDialog(Me)
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1621,8 +1621,8 @@ Public Class MainForm
         Try
             Dim Dversion1 As AboutForm = New AboutForm()
             Dversion1.ShowDialog(Me)
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1635,8 +1635,8 @@ Public Class MainForm
             Dim setumei As String
             setumei = Replace(Application.ExecutablePath, "Gets6_JugEx.exe", "\man\menu.htm")
             Process.Start(setumei)
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
@@ -1648,16 +1648,16 @@ Public Class MainForm
         Try
             Dim DresultForm As ResultsForm = New ResultsForm()
             DresultForm.ShowDialog(Me)
-        Catch Dyoriget6ex As Exception
-            DExceptionWrite(Dyoriget6ex)
+        Catch ex As Exception
+            DExceptionWrite(ex)
         End Try
     End Sub
 
-    Private Sub DExceptionWrite(ByVal Dyoriget6ex As Exception)
+    Private Sub DExceptionWrite(ByVal ex As Exception)
         ' 例外をユーザに通知する
         ' デバッグ中は詳細を表示する
         If AppState.DebugMode Then
-            MsgBox(Dyoriget6ex.ToString(), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "エラー")
+            MsgBox(ex.ToString(), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "エラー")
         Else
             MsgBox("エラーが発生しました。" & vbCrLf & "お手数ですがやり直してください。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "エラー")
         End If
