@@ -70,11 +70,11 @@ Public Class MainForm
     ''' </summary>
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim WinFog1UC As New TermsForm()
+        Dim termsForm As New TermsForm()
 
         Try
-            WinFog1UC.StartPosition = FormStartPosition.CenterScreen
-            WinFog1UC.ShowDialog(Me)
+            termsForm.StartPosition = FormStartPosition.CenterScreen
+            termsForm.ShowDialog(Me)
             If AppState.TermsAccepted = False Then
                 ' Close does not end this handler, so the rest of the setup still runs before
                 ' the form closes. It is posted: closing while Load runs leaves the window half made.
@@ -178,7 +178,7 @@ Public Class MainForm
         '   機能    : 指定ゲーム数のシミュレーションを行う
         '----------------------------------------------------
 
-        Dim Dbairitu As Integer     ' 選択された設定
+        Dim setting As Integer     ' 選択された設定
 
         Try
             ' Input that is not numeric does nothing, and no message is shown.
@@ -187,14 +187,14 @@ Public Class MainForm
             '----- 初期条件の取得
 
             mMode = "SIM"
-            Dbairitu = CInt(SettingCombo.SelectedValue)
+            setting = CInt(SettingCombo.SelectedValue)
             AppState.TargetGames = CInt(GameCountBox.Text)
             ' Sets the display step used by UpdateDisplay. "8000" has 4 digits, giving 1000, so the
             ' screen updates every 100 games.
             mGameStep = CInt(10 ^ (GameCountBox.Text.Length - 1))
             AppState.SaveLog = DetailLogCheckBox.Checked
             ' This also raises PlayNo by one, which changes the seed PlayGames uses.
-            StartMachine(Dbairitu)
+            StartMachine(setting)
 
             Me.Refresh()    ' メインウィンドウを再描画する
 
@@ -226,9 +226,9 @@ Public Class MainForm
 
         Dim Dgame_end As Integer
 
-        Dim DhitYaku As String
-        Dim DhasuYaku As String
-        Dim gotwPoint As Integer    ' 払い出し数
+        Dim role As String
+        Dim bonus As String
+        Dim payout As Integer    ' 払い出し数
 
         Try
 
@@ -279,12 +279,12 @@ Public Class MainForm
                 AppState.Medals -= 3
 
                 '----- 1G分の処理
-                AppState.Engine.RecordSpin(AppState.GameNo, DhitYaku, DhasuYaku, gotwPoint)
+                AppState.Engine.RecordSpin(AppState.GameNo, role, bonus, payout)
 
-                If DhitYaku <> "X" Then AppState.Medals = AppState.Medals + gotwPoint
+                If role <> "X" Then AppState.Medals = AppState.Medals + payout
 
                 If AppState.SaveLog Then
-                    Select Case DhitYaku
+                    Select Case role
                         Case "X"
                             Dbuf.Append("ハズレ")
                         Case "R"
@@ -298,7 +298,7 @@ Public Class MainForm
                         Case "BL"
                             Dbuf.Append("ベル　")
                     End Select
-                    Dbuf.Append(" " & gotwPoint & vbCrLf)
+                    Dbuf.Append(" " & payout & vbCrLf)
                 End If
 
 
@@ -321,7 +321,7 @@ Public Class MainForm
                     ' payout, medals, the four role, flag and bonus counts, then two monitor
                     ' probabilities and a zero.
                     Dim sql1 As String = "INSERT INTO DEME VALUES (" & AppState.PlayNo & ",'" & AppState.Engine.CurrentConfig & "','" & AppState.Engine.Title & "', " & _
-                    AppState.GameNo & "," & AppState.GameNo - AppState.LastBonusGame & ",'" & DhitYaku & "','" & DhasuYaku & "'," & gotwPoint & "," & AppState.Medals & ","
+                    AppState.GameNo & "," & AppState.GameNo - AppState.LastBonusGame & ",'" & role & "','" & bonus & "'," & payout & "," & AppState.Medals & ","
 
                     sql1 = sql1 & AppState.Engine.MachineHits(0) & "," & AppState.Engine.MachineHits(1) & "," & AppState.Engine.MachineHits(2) & "," & AppState.Engine.MachineHits(3) & "," & AppState.BonusGameCount & ","
 
@@ -337,11 +337,11 @@ Public Class MainForm
 
                 End If
 
-                ' A bonus was drawn this game when DhasuYaku is not "X".
-                If DhasuYaku <> "X" Then
+                ' A bonus was drawn this game when bonus is not "X".
+                If bonus <> "X" Then
                     '----- 当選履歴の更新
                     If AppState.GameNo <= 10000 Then
-                        AppState.BonusHistory.Insert(0, DhasuYaku)
+                        AppState.BonusHistory.Insert(0, bonus)
                         ' The interval is stored in hundreds of games, by integer division.
                         ' For example, 345 games since the last bonus stores 3.
                         AppState.BonusIntervals.Insert(0, (AppState.GameNo - AppState.LastBonusGame) \ 100)
@@ -354,7 +354,7 @@ Public Class MainForm
                     AppState.LastBonusGame = AppState.GameNo
                     mBackCnt = 0
                     ' Bonus games cost 1 medal each here, where normal games cost 3.
-                    RunBonusSequence(DhasuYaku, 1)
+                    RunBonusSequence(bonus, 1)
 
                     UpdateDisplay()
 
@@ -398,22 +398,22 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Plays one bonus until the payout collected in it exceeds GetPrizeValue. gamesu is the
+    ''' Plays one bonus until the payout collected in it exceeds GetPrizeValue. costPerGame is the
     ''' medal cost of each bonus game.
     ''' </summary>
-    Public Sub RunBonusSequence(ByVal DhasuYaku As String, ByVal gamesu As Integer)     'ボーナス消化
+    Public Sub RunBonusSequence(ByVal bonus As String, ByVal costPerGame As Integer)     'ボーナス消化
 
-        Dim DhitYaku As String
-        Dim DspinHasu As String     ' the spin's own bonus part, so DhasuYaku still names this bonus
-        Dim gotwPoint As Integer
-        Dim Dgames As Integer
-        Dim Dbll, Dberrys As Integer
+        Dim role As String
+        Dim spinBonus As String     ' the spin's own bonus part, so that bonus still names the one being played
+        Dim payout As Integer
+        Dim payoutLimit As Integer
+        Dim bonusPayout, bonusNet As Integer
 
         Try
 
             '----- タイトル
             If AppState.SaveLog Then
-                Select Case DhasuYaku
+                Select Case bonus
                     Case "BIG"
                         Dbuf.Append("---- BIG ----" & vbCrLf)
                     Case "REG"
@@ -423,19 +423,19 @@ Public Class MainForm
 
             '----- 得点処理
             AppState.Engine.CurrentPlayer = "B"
-            Dbll = 0
-            Dberrys = 0
+            bonusPayout = 0
+            bonusNet = 0
 
             ' The loop exits only when the total is strictly greater than this. A payout that
             ' lands exactly on the limit plays one more game.
-            Dgames = AppState.Engine.GetPrizeValue(DhasuYaku)
+            payoutLimit = AppState.Engine.GetPrizeValue(bonus)
 
             Do
-                AppState.Medals -= gamesu
+                AppState.Medals -= costPerGame
 
                 ' Bonus spins are numbered by BonusGameCount, a counter across all bonuses,
                 ' not by GameNo.
-                AppState.Engine.RecordSpin(AppState.BonusGameCount, DhitYaku, DspinHasu, gotwPoint)
+                AppState.Engine.RecordSpin(AppState.BonusGameCount, role, spinBonus, payout)
 
                 If AppState.Medals < 0 Then
                     ' The log shows the balance before this spin's payout, which is added
@@ -445,13 +445,13 @@ Public Class MainForm
                     If AppState.SaveLog Then Dbuf.Append("--> " & Format(AppState.Medals, "+00000  "))
                 End If
 
-                Dbll += gotwPoint
+                bonusPayout += payout
                 ' Net gain within the bonus. Payouts of 15 and 15 at a cost of 1 each give
-                ' Dbll 30 and Dberrys 28.
-                Dberrys += (gotwPoint - gamesu)
+                ' bonusPayout 30 and bonusNet 28.
+                bonusNet += (payout - costPerGame)
 
                 If AppState.SaveLog Then
-                    Select Case DhitYaku
+                    Select Case role
                         Case "X"
                             Dbuf.Append("ハズレ")
                         Case "R"
@@ -465,17 +465,17 @@ Public Class MainForm
                         Case "BL"
                             Dbuf.Append("ベル　")
                     End Select
-                    Dbuf.Append(" " & Format(gotwPoint, "#0") & " " & Dbll & " " & Dberrys & vbCrLf)
+                    Dbuf.Append(" " & Format(payout, "#0") & " " & bonusPayout & " " & bonusNet & vbCrLf)
                 End If
 
-                AppState.Medals = AppState.Medals + gotwPoint
+                AppState.Medals = AppState.Medals + payout
                 AppState.BonusGameCount += 1
-                If Dbll > Dgames Then Exit Do
+                If bonusPayout > payoutLimit Then Exit Do
             Loop
 
 
             If AppState.SaveLog Then
-                Select Case DhasuYaku
+                Select Case bonus
                     Case "BIG"
                         Dbuf.Append("---- BIG End ----" & vbCrLf)
                     Case "REG"
@@ -508,11 +508,11 @@ Public Class MainForm
             FileOpen(iFileNo, ".\data\demelog.txt", OpenMode.Output, OpenAccess.Write)
             Print(iFileNo, Dbuf.ToString())
             FileClose(iFileNo)
-            Dim Processesnotepad As System.Diagnostics.Process = System.Diagnostics.Process.Start("notepad.exe", ".\data\demelog.txt")
+            Dim notepad As System.Diagnostics.Process = System.Diagnostics.Process.Start("notepad.exe", ".\data\demelog.txt")
             ' The Notepad window handle is only valid once the process is idle for input.
             ' Moving it earlier would target no window.
-            Processesnotepad.WaitForInputIdle()
-            MoveWindow(Processesnotepad.MainWindowHandle, 300, 10, 300, 600, 1)
+            notepad.WaitForInputIdle()
+            MoveWindow(notepad.MainWindowHandle, 300, 10, 300, 600, 1)
         Catch ex As Exception
             DExceptionWrite(ex)
         End Try
@@ -530,7 +530,6 @@ Public Class MainForm
         '-------------------------------------------------------------------------------
 
         Dim dispFlag As Boolean = False
-        Dim cForm2 As ProbabilityModel = New ProbabilityModel()
 
         Try
             If AppState.QuietMode Then Exit Sub
@@ -957,7 +956,7 @@ Public Class MainForm
         '----------------------------------------------------
 
         Dim strSql2 As String   '履歴EntrySql文
-        Dim tStr As Integer
+        Dim guess As Integer
 
         Try
             ' No game has been played on this machine yet.
@@ -980,11 +979,11 @@ Public Class MainForm
             ' The guess comes from the control's Name property set in the designer, not from
             ' the field name. Setting1Button is "Button2", and its 7th character 2 minus 1
             ' gives 1. Renaming these controls changes the guess.
-            tStr = CInt(Mid(CType(sender, Button).Name, 7, 1)) - 1
+            guess = CInt(Mid(CType(sender, Button).Name, 7, 1)) - 1
             '-------------------------------------------------
             '履歴への登録
             '-------------------------------------------------
-            If tStr = AppState.Engine.CurrentConfig Then
+            If guess = AppState.Engine.CurrentConfig Then
                 ' A correct guess adds the points left. A wrong one records 0.
                 mTotalScore = mTotalScore + mPoints
             Else
@@ -995,7 +994,7 @@ Public Class MainForm
             ' actually played.
             strSql2 = "INSERT INTO GAME VALUES (" & AppState.PlayNo & "," & _
                 AppState.GameNo - 1 & "," & _
-                tStr & "," & _
+                guess & "," & _
                 AppState.Engine.CurrentConfig & "," & _
                 mPoints & "," & _
                 mTotalScore & ")"
@@ -1079,12 +1078,12 @@ Public Class MainForm
             ' While a run longer than 10000 games is in progress, painting is skipped until
             ' its last game.
             If AppState.TargetGames > 10000 And AppState.GameNo <> AppState.TargetGames Then Exit Sub
-            Dim cTs As Graphics = Me.CreateGraphics()
+            Dim g As Graphics = Me.CreateGraphics()
             ' These lines divide the three panels, whose controls start at x = 405 and x =
             ' 719.
-            cTs.DrawLine(Pens.Black, 389, 15, 389, 460)
-            cTs.DrawLine(Pens.Black, 705, 15, 705, 650)
-            cTs.Dispose()
+            g.DrawLine(Pens.Black, 389, 15, 389, 460)
+            g.DrawLine(Pens.Black, 705, 15, 705, 650)
+            g.Dispose()
             mPainter.DrawAmplitudeChart(True)
             mPainter.DrawStatusGrid()
         Catch ex As Exception
@@ -1145,10 +1144,10 @@ Public Class MainForm
             mMode = "KA"
 
             AppState.Engine.RivalMode = True
-            Dim DyosekiCount As Integer
+            Dim rowCount As Integer
             Dim strSql As String = "SELECT COUNT(*) FROM KAT"
-            DyosekiCount = CInt(_database.QueryScalar(strSql))
-            If DyosekiCount > 0 Then
+            rowCount = CInt(_database.QueryScalar(strSql))
+            If rowCount > 0 Then
 
                 strSql = "SELECT MAX(PNO) FROM KAT"
                 AppState.PlayNo = CInt(_database.QueryScalar(strSql))
@@ -1214,30 +1213,30 @@ Public Class MainForm
         '----------------------------------------------------
 
         Dim kai1 As Integer     ' 回転数
-        Dim DsouSen As String
-        Dim DstrmoveqSql As String
+        Dim reason As String
+        Dim sql As String
 
         Try
             mMonitor._status = "K"
             If AppState.GameNo >= Dlimit Then
                 ' Reaching the 8000-game limit counts as a finished run. Anything less is a
                 ' move to another machine.
-                DsouSen = "完走"
+                reason = "完走"
             Else
-                DsouSen = "台移動"
+                reason = "台移動"
             End If
             ' Added before the insert so that TCOIN holds the new running total.
             AppState.PlayerTotal = AppState.PlayerTotal + AppState.Medals
-            DstrmoveqSql = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
-            DstrmoveqSql = DstrmoveqSql & "('P'," & AppState.PlayNo & "," & AppState.GameNo - 1 & "," & AppState.Medals & "," & _
+            sql = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
+            sql = sql & "('P'," & AppState.PlayNo & "," & AppState.GameNo - 1 & "," & AppState.Medals & "," & _
                 AppState.PlayerTotal & "," & _
-                AppState.Engine.CurrentConfig & ",'" & DsouSen & "',0,'0')"
+                AppState.Engine.CurrentConfig & ",'" & reason & "',0,'0')"
             ' Batch runs write to the recorder, not the local database. Keep deletes and
             ' inserts on the same store.
             If AppState.BatchMode Then
-                _sqlRecorder.ExecuteUpdate(DstrmoveqSql)
+                _sqlRecorder.ExecuteUpdate(sql)
             Else
-                _database.ExecuteNonQuery(DstrmoveqSql)  'データーinsert
+                _database.ExecuteNonQuery(sql)  'データーinsert
             End If
 
             ShowPlayerGrid()
@@ -1619,8 +1618,8 @@ Public Class MainForm
         '------------------------------------------------------------
 
         Try
-            Dim Dversion1 As AboutForm = New AboutForm()
-            Dversion1.ShowDialog(Me)
+            Dim aboutForm As AboutForm = New AboutForm()
+            aboutForm.ShowDialog(Me)
         Catch ex As Exception
             DExceptionWrite(ex)
         End Try
@@ -1632,9 +1631,9 @@ Public Class MainForm
         '------------------------------------------------------------
 
         Try
-            Dim setumei As String
-            setumei = Replace(Application.ExecutablePath, "Gets6_JugEx.exe", "\man\menu.htm")
-            Process.Start(setumei)
+            Dim manualPath As String
+            manualPath = Replace(Application.ExecutablePath, "Gets6_JugEx.exe", "\man\menu.htm")
+            Process.Start(manualPath)
         Catch ex As Exception
             DExceptionWrite(ex)
         End Try
