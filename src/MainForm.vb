@@ -323,13 +323,13 @@ Public Class MainForm
                     Dim sql1 As String = "INSERT INTO DEME VALUES (" & AppState.PlayNo & ",'" & AppState.Engine.CurrentConfig & "','" & AppState.Engine.Title & "', " & _
                     AppState.GameNo & "," & AppState.GameNo - AppState.LastBonusGame & ",'" & role & "','" & bonus & "'," & payout & "," & AppState.Medals & ","
 
-                    sql1 = sql1 & AppState.Engine.MachineHits(0) & "," & AppState.Engine.MachineHits(1) & "," & AppState.Engine.MachineHits(2) & "," & AppState.Engine.MachineHits(3) & "," & AppState.BonusGameCount & ","
+                    sql1 = sql1 & AppState.Engine.RoleHits(0) & "," & AppState.Engine.RoleHits(1) & "," & AppState.Engine.RoleHits(2) & "," & AppState.Engine.RoleHits(3) & "," & AppState.BonusGameCount & ","
 
-                    sql1 = sql1 & AppState.Engine.MachineBonusHits(0) & "," & AppState.Engine.MachineBonusHits(1) & _
-                    "," & AppState.Engine.MachineBonusHits(2) & "," & AppState.Engine.MachineBonusHits(3) & ","
+                    sql1 = sql1 & AppState.Engine.BonusRoleHits(0) & "," & AppState.Engine.BonusRoleHits(1) & _
+                    "," & AppState.Engine.BonusRoleHits(2) & "," & AppState.Engine.BonusRoleHits(3) & ","
 
-                    sql1 = sql1 & AppState.Engine.ConfigHits(0) & "," & AppState.Engine.ConfigHits(1) & _
-                    "," & AppState.Engine.ConfigHits(2) & "," & AppState.Engine.ConfigHits(3) & ","
+                    sql1 = sql1 & AppState.Engine.PrizeHits(0) & "," & AppState.Engine.PrizeHits(1) & _
+                    "," & AppState.Engine.PrizeHits(2) & "," & AppState.Engine.PrizeHits(3) & ","
 
                     sql1 = sql1 + (setprib & "," & setPointb & "," & setZero & ")")
 
@@ -540,16 +540,16 @@ Public Class MainForm
             If dispFlag Then
                 GameNumberBox.Text = CStr(AppState.GameNo)
                 MedalBox.Text = CStr(AppState.Medals)
-                BigCountBox.Text = CStr(AppState.Engine.ConfigHits(0))
-                RegCountBox.Text = CStr(AppState.Engine.ConfigHits(1))
+                BigCountBox.Text = CStr(AppState.Engine.PrizeHits(0))
+                RegCountBox.Text = CStr(AppState.Engine.PrizeHits(1))
                 ' A zero count makes the division give infinity or NaN instead of throwing.
                 ' BlankInvalidRate blanks the text those format to.
-                BigRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.ConfigHits(0) * 1.0, "0.0"))
-                RegRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.ConfigHits(1) * 1.0, "0.0"))
-                GrapeCountBox.Text = CStr(AppState.Engine.MachineHits(1))
-                CherryCountBox.Text = CStr(AppState.Engine.MachineHits(2))
-                GrapeRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.MachineHits(1) * 1.0, "0.00"))
-                CherryRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.MachineHits(2) * 1.0, "0.00"))
+                BigRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.PrizeHits(0) * 1.0, "0.0"))
+                RegRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.PrizeHits(1) * 1.0, "0.0"))
+                GrapeCountBox.Text = CStr(AppState.Engine.RoleHits(1))
+                CherryCountBox.Text = CStr(AppState.Engine.RoleHits(2))
+                GrapeRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.RoleHits(1) * 1.0, "0.00"))
+                CherryRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.RoleHits(2) * 1.0, "0.00"))
                 ' Payout rate in percent of medals bet. 1000 games at +150 medals gives (3000
                 ' + 150) * 100 / 3000 = 105.00.
                 RateTextBox.Text = Format((AppState.GameNo * 3.0 + AppState.Medals) * 100.0 / (AppState.GameNo * 3.0), "0.00")

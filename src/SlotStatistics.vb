@@ -8,7 +8,7 @@ Public Class SlotStatistics
     Public ConfigCount As Integer    'メーカーの数
     Public PlayerCount As Integer    '機種の数
     Public PrizeCount As Integer    '設定の数
-    Public MachineCount As Integer    'モードの数
+    Public RoleCount As Integer    'モードの数
     Public PlayerIndex As Integer    '機種コード
     Public ConfigIndex As Integer    'モードコード
     Public RecordCount As Integer '全データ数
@@ -20,12 +20,12 @@ Public Class SlotStatistics
     ''' </summary>
     Public Slots(6, 8, 65536) As String  '固定データ'"R", "10", ":", "BIG"
     ''' <summary>
-    ''' MachineHits and MachineBonusHits are indexed by position in MachineNames, and ConfigHits by
+    ''' RoleHits and BonusRoleHits are indexed by position in RoleNames, and PrizeHits by
     ''' position in PrizeNames, so those lists must fit these arrays.
     ''' </summary>
-    Public ConfigHits(4) As Integer    '押し順分類別合算（ｽｲｶ・リプレイ・ベル）
-    Public MachineHits(6) As Integer    'BIG合計ステップ数に対する出現構成比率
-    Public MachineBonusHits(4) As Integer    'ｽｲｶ合計ステップ数に対する出現構成比率
+    Public PrizeHits(4) As Integer    '押し順分類別合算（ｽｲｶ・リプレイ・ベル）
+    Public RoleHits(6) As Integer    'BIG合計ステップ数に対する出現構成比率
+    Public BonusRoleHits(4) As Integer    'ｽｲｶ合計ステップ数に対する出現構成比率
 
     '表示パラメータ
     Private _encodedText As String = "RCUTH1XUKJ\THHUEE"
@@ -54,7 +54,7 @@ Public Class SlotStatistics
 
     Public PlayerNames As New ArrayList()
     Public ConfigNames As New ArrayList()
-    Public MachineNames As New ArrayList()
+    Public RoleNames As New ArrayList()
     Public PrizeNames As New ArrayList()
     Public BonusNames As New ArrayList()
     Private _prizeValues As New ArrayList()
@@ -68,16 +68,16 @@ Public Class SlotStatistics
     ''' Resets only the tallies; the table in Slots stays loaded.
     ''' </summary>
     Public Sub ClearCounts()
-        Array.Clear(MachineHits, 0, MachineHits.Length)
-        Array.Clear(ConfigHits, 0, ConfigHits.Length)
-        Array.Clear(MachineBonusHits, 0, MachineBonusHits.Length)
+        Array.Clear(RoleHits, 0, RoleHits.Length)
+        Array.Clear(PrizeHits, 0, PrizeHits.Length)
+        Array.Clear(BonusRoleHits, 0, BonusRoleHits.Length)
     End Sub
 
     ''' <summary>
     ''' Draws one random cell for the current player and mode and returns its parts through the
     ''' ByRef arguments. An empty cell returns "X", "X", 0.
     ''' </summary>
-    Public Sub RecordSpin(ByVal spin As Integer, ByRef machine As String, ByRef prize As String, ByRef payout As Integer)
+    Public Sub RecordSpin(ByVal spin As Integer, ByRef role As String, ByRef prize As String, ByRef payout As Integer)
         Dim index As Integer
         Dim entry As String
         Dim parts() As String
@@ -94,34 +94,32 @@ Public Class SlotStatistics
             entry = Slots(PlayerIndex, ConfigIndex, index)
 
             If entry = "" Then
-                machine = "X"
+                role = "X"
                 prize = "X"
                 payout = 0
             Else
                 parts = Split(entry, ":")
-                machine = parts(0)
+                role = parts(0)
                 prize = parts(1)
                 payout = CInt(parts(2))
 
                 '並び分布(時短中を除外）
-                If Not (PlayerName = "B") And Not (machine = "X") Then
-                    ' For player "B", machine hits go to MachineBonusHits instead and prize hits
+                If Not (PlayerName = "B") And Not (role = "X") Then
+                    ' For player "B", role hits go to BonusRoleHits instead and prize hits
                     ' are not counted. "X" means no result in that part.
-                    MachineHits(MachineNames.IndexOf(machine)) += 1
+                    RoleHits(RoleNames.IndexOf(role)) += 1
                 End If
 
                 If Not (PlayerName = "B") And Not (prize = "X") Then
-                    ConfigHits(PrizeNames.IndexOf(prize)) += 1
+                    PrizeHits(PrizeNames.IndexOf(prize)) += 1
                 End If
 
-                If (PlayerName = "B") And Not (machine = "X") Then
-                    MachineBonusHits(MachineNames.IndexOf(machine)) += 1
+                If (PlayerName = "B") And Not (role = "X") Then
+                    BonusRoleHits(RoleNames.IndexOf(role)) += 1
                 End If
 
             End If
         Catch ex As Exception
-            Dim errorFlag
-            errorFlag = 1
             ' The caller reports it: the ByRef results would otherwise be the last spin's.
             Throw
         End Try
@@ -163,7 +161,7 @@ Public Class SlotStatistics
         ' The name lists are filled anew, so a second load does not keep the first one's names.
         PlayerNames.Clear()
         ConfigNames.Clear()
-        MachineNames.Clear()
+        RoleNames.Clear()
         PrizeNames.Clear()
         _prizeValues.Clear()
         fileNo = FreeFile()
@@ -196,7 +194,7 @@ Public Class SlotStatistics
         fields = Split(lines(1), ",")
         PlayerCount = CInt(fields(0))
         ConfigCount = CInt(fields(1))
-        MachineCount = CInt(fields(2))
+        RoleCount = CInt(fields(2))
         PrizeCount = CInt(fields(3))
 
         '機種 対応モード 小役 設定
@@ -211,8 +209,8 @@ Public Class SlotStatistics
         Next row
 
         fields = Split(lines(4), ",")
-        For row = 0 To MachineCount - 1
-            MachineNames.Add(fields(row))
+        For row = 0 To RoleCount - 1
+            RoleNames.Add(fields(row))
         Next row
 
         fields = Split(lines(5), ",")
