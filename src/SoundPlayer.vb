@@ -3,18 +3,18 @@ Imports System.Threading
 
 Public Class SoundPlayer
     Public Declare Auto Function PlaySound Lib "winmm.dll" Alias "PlaySound" _
-    (ByVal p0 As String, ByVal p1 As Int32, ByVal p2 As Int32) As Int32
+    (ByVal sound As String, ByVal moduleHandle As Int32, ByVal flags As Int32) As Int32
 
     Public Const PlayFlagSync As Integer = &H0
     Public Const PlayFlagAsync As Integer = &H1
     Public Const PlayFlagFileName As Integer = &H20000
-    Public Const PlayFlagFileNameAlt As Integer = &H40004
+    Public Const PlayFlagResource As Integer = &H40004
 
     ''' <summary>
-    ''' noflash is the number of plays, and zero or less plays nothing. A type outside SoundKind
+    ''' playCount is the number of plays, and zero or less plays nothing. A type outside SoundKind
     ''' leaves only the folder path.
     ''' </summary>
-    Public Sub PlayRepeatedSound(ByVal type As SoundKind, ByVal noflash As Integer)
+    Public Sub PlayRepeatedSound(ByVal type As SoundKind, ByVal playCount As Integer)
         Dim strSoundFileLocation As String = Environ("windir") & "\\Media\\"
 
         Select Case type
@@ -30,11 +30,11 @@ Public Class SoundPlayer
                 strSoundFileLocation &= "tada.wav"
         End Select
 
-        For i As Integer = 0 To noflash - 1
+        For i As Integer = 0 To playCount - 1
 
             ' SND_FILENAME Or SND_ASYNC returns at once, so the one-second sleep spaces the plays.
-            ' The caller blocks for about noflash seconds.
-            PlaySound(strSoundFileLocation, 0, &H20000 Or &H1)
+            ' The caller blocks for about playCount seconds.
+            PlaySound(strSoundFileLocation, 0, PlayFlagFileName Or PlayFlagAsync)
             Thread.Sleep(1000)
 
         Next
