@@ -3,7 +3,7 @@
 ''' so the target surface must be laid out to match.
 ''' </summary>
 Public Class ChartPainter
-    Dim blue_pen As New Pen(Color.Gray)
+    Dim gridPen As New Pen(Color.Gray)
     Dim blackFont As New Font("Times New Roman", 8)
     Dim g As Graphics
     Dim gray_pen As New Pen(Color.Gray)
@@ -14,10 +14,10 @@ Public Class ChartPainter
     End Sub
 
     ''' <summary>
-    ''' When isHideGrid is True, the grid, axes and scale labels are drawn before the trace.
+    ''' When drawGrid is True, the grid, axes and scale labels are drawn before the trace.
     ''' Otherwise only the trace is drawn over what is already there.
     ''' </summary>
-    Public Sub DrawAmplitudeChart(ByVal isHideGrid As Boolean)
+    Public Sub DrawAmplitudeChart(ByVal drawGrid As Boolean)
         Try
             ' While stopped, the method jumps to the end and draws nothing.
             If AppState.QuietMode Then GoTo nextStep
@@ -44,21 +44,21 @@ Public Class ChartPainter
             ' stays in bounds.
             ReDim vline(x_max)
 
-            blue_pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
+            gridPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
 
-            If (isHideGrid = True) Then
-                g.DrawLine(blue_pen, x0, CInt(y0 - y_range / 2), x0 + x_max, CInt(y0 - y_range / 2))
-                g.DrawLine(blue_pen, x0, CInt(y0 - y_range / 4), x0 + x_max, CInt(y0 - y_range / 4))
+            If (drawGrid = True) Then
+                g.DrawLine(gridPen, x0, CInt(y0 - y_range / 2), x0 + x_max, CInt(y0 - y_range / 2))
+                g.DrawLine(gridPen, x0, CInt(y0 - y_range / 4), x0 + x_max, CInt(y0 - y_range / 4))
                 g.DrawLine(Pens.Black, x0, y0, x0 + x_max, y0)  'line y0
                 g.DrawLine(Pens.Black, x0, y0 + 1, x0 + x_max, y0 + 1)  'line y0
 
-                g.DrawLine(blue_pen, x0, CInt(y0 + y_range / 4), x0 + x_max, CInt(y0 + y_range / 4))
-                g.DrawLine(blue_pen, x0, CInt(y0 + y_range / 2), x0 + x_max, CInt(y0 + y_range / 2))
+                g.DrawLine(gridPen, x0, CInt(y0 + y_range / 4), x0 + x_max, CInt(y0 + y_range / 4))
+                g.DrawLine(gridPen, x0, CInt(y0 + y_range / 2), x0 + x_max, CInt(y0 + y_range / 2))
 
                 g.DrawLine(Pens.Black, x0, CInt(y0 - y_range / 2), x0, CInt(y0 + y_range / 2))
                 'Vertical line
                 For i = 1 To 10
-                    g.DrawLine(blue_pen, CInt(x0 + x_max / 10 * i), CInt(y0 - y_range / 2), CInt(x0 + x_max / 10 * i), CInt(y0 + y_range / 2))
+                    g.DrawLine(gridPen, CInt(x0 + x_max / 10 * i), CInt(y0 - y_range / 2), CInt(x0 + x_max / 10 * i), CInt(y0 + y_range / 2))
                 Next
 
                 For i = 0 To 10
@@ -109,14 +109,14 @@ nextStep:
     End Sub
 
     ''' <summary>
-    ''' Draws 40 rows, one per pulse. Each row has a coloured marker in column 0 followed by up to
-    ''' 13 bit boxes.
+    ''' Draws 40 rows, one per bonus, newest first. Each row has a coloured marker in column 0
+    ''' followed by up to 13 boxes for the games before it, in hundreds.
     ''' </summary>
     Public Sub DrawStatusGrid()
         Try
             If (AppState.QuietMode = True) Then Exit Sub
 
-            ' Skips the redraw while the sample count is between 10000 and samplerate.
+            ' Skips the redraw while a run is past game 10000 and short of TargetGames.
             If AppState.GameNo > 10000 And AppState.GameNo < AppState.TargetGames Then
                 Exit Sub
             End If
@@ -139,24 +139,24 @@ nextStep:
             y_range = 145
             height = 400
 
-            blue_pen.DashStyle = Drawing2D.DashStyle.Dot
+            gridPen.DashStyle = Drawing2D.DashStyle.Dot
 
             g.DrawLine(Pens.Black, x0, y0, x0, y0 + height)
-            g.DrawLine(blue_pen, x0 + 65, y0, x0 + 65, y0 + height)
-            g.DrawLine(blue_pen, x0 + 115, y0, x0 + 115, y0 + height)
+            g.DrawLine(gridPen, x0 + 65, y0, x0 + 65, y0 + height)
+            g.DrawLine(gridPen, x0 + 115, y0, x0 + 115, y0 + height)
 
-            blue_pen.DashStyle = Drawing2D.DashStyle.Dot
+            gridPen.DashStyle = Drawing2D.DashStyle.Dot
             For ipulse = 0 To 39
                 ' Row pitch is height / 40 = 10 px.
-                g.DrawLine(blue_pen, x0, CInt(y0 + ipulse * height / 40), x0 + y_range, CInt(y0 + ipulse * height / 40))
+                g.DrawLine(gridPen, x0, CInt(y0 + ipulse * height / 40), x0 + y_range, CInt(y0 + ipulse * height / 40))
                 ' Pads one-digit row numbers to two characters so they line up.
                 g.DrawString(Right(" " & (ipulse + 1).ToString, 2), blackFont, Brushes.Black, x0 - 15, CInt(y0 + ipulse * height / 40))
             Next
             ' After the loop ipulse is 40, so this draws the bottom border at y0 + 400.
-            g.DrawLine(blue_pen, x0, CInt(y0 + ipulse * height / 40), x0 + y_range, CInt(y0 + ipulse * height / 40))
+            g.DrawLine(gridPen, x0, CInt(y0 + ipulse * height / 40), x0 + y_range, CInt(y0 + ipulse * height / 40))
 
             length_plot = AppState.BonusHistory.Count - 1
-            ' Only the first 40 pulses fit the grid.
+            ' Only the newest 40 bonuses fit the grid.
             If length_plot > 39 Then length_plot = 39
 
             For ipulse = 0 To length_plot
@@ -170,7 +170,7 @@ nextStep:
                     g.FillRectangle(Brushes.Green, New Rectangle(x0 + first_plot * 10 + 2, CInt(y0 + ipulse * height / 40) + 2, 8, 6))
                 End Select
 
-                ' Draws iBitCount + 1 boxes starting at column 1. For example, a count of 3 fills
+                ' Draws interval + 1 boxes starting at column 1. For example, a count of 3 fills
                 ' columns 1 to 4.
                 For first_plot = 1 To AppState.BonusIntervals.Item(ipulse) + 1
                     g.FillRectangle(Brushes.Black, New Rectangle(x0 + first_plot * 10 + 6, CInt(y0 + ipulse * height / 40) + 2, 8, 6))
