@@ -37,8 +37,8 @@ Public Class ResultsForm
         Dim sql As String
         Dim playerTable As DataTable = New DataTable()
         Dim opponentTable As DataTable = New DataTable()
-        Dim maxGame As Integer
-        Dim gameCount As Integer
+        Dim lastPlayNo As Integer
+        Dim rowCount As Integer
         Dim coins As Integer
         Dim headers() As String
         Dim formats() As String
@@ -52,13 +52,14 @@ Public Class ResultsForm
             '設定別最終総ゲーム数を調べる（枚数＝回数）
             '最終ゲーム数はテーブルの中の３つ目のデータを使う
             sql = "SELECT COUNT(*) FROM KAT"
-            gameCount = CInt(_mainForm._database.QueryScalar(sql))
-            ' With no rows, returns before maxGame is used as a divisor, leaving the grids empty.
-            If gameCount = 0 Then
+            rowCount = CInt(_mainForm._database.QueryScalar(sql))
+            ' With no rows, returns before lastPlayNo is used as a divisor, leaving the grids
+            ' empty.
+            If rowCount = 0 Then
                 Exit Sub
             End If
             sql = "SELECT MAX(PNO) FROM KAT"
-            maxGame = CInt(_mainForm._database.QueryScalar(sql))
+            lastPlayNo = CInt(_mainForm._database.QueryScalar(sql))
 
             ' The 100.0 makes the share a real division: 30 of this player's 120 rows gives 25.0,
             ' shown with one decimal.
@@ -73,13 +74,13 @@ Public Class ResultsForm
             _playerFormatter.ApplyTableStyle(Me.PlayerGrid, "GOMI1", headers, formats, widths)
 
 
-            ' maxGame is taken over both players, so each player's TCOIN is read at that same last
-            ' PNO.
-            sql = "SELECT TCOIN FROM KAT WHERE PLAYER='P' AND PNO=" & maxGame
+            ' lastPlayNo is taken over both players, so each player's TCOIN is read at that
+            ' same last PNO.
+            sql = "SELECT TCOIN FROM KAT WHERE PLAYER='P' AND PNO=" & lastPlayNo
             coins = CInt(_mainForm._database.QueryScalar(sql))
             ' "/" on integers gives a Double in Visual Basic, so TCOIN 1200 at PNO 40 shows
             ' "30.0".
-            Me.PlayerRateBox.Text = Format(coins / maxGame, "0.0")
+            Me.PlayerRateBox.Text = Format(coins / lastPlayNo, "0.0")
 
             ' Only this license value fills the opponent grid. Otherwise only the caption changes
             ' and OpponentRateBox stays blank.
@@ -97,9 +98,9 @@ Public Class ResultsForm
                 _opponentFormatter.ApplyTableStyle(Me.OpponentGrid, "GOMI2", headers, formats, widths)
 
 
-                sql = "SELECT TCOIN FROM KAT WHERE PLAYER='K' AND PNO=" & maxGame
+                sql = "SELECT TCOIN FROM KAT WHERE PLAYER='K' AND PNO=" & lastPlayNo
                 coins = CInt(_mainForm._database.QueryScalar(sql))
-                Me.OpponentRateBox.Text = Format(coins / maxGame, "0.0")
+                Me.OpponentRateBox.Text = Format(coins / lastPlayNo, "0.0")
             End If
         Catch ex As Exception
             ShowError(ex)
