@@ -2,14 +2,14 @@ Public Class TermsForm
 
     Private Sub TermsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim mCrLf As String
-        mCrLf = vbCrLf
+        Dim terms As String
+        terms = vbCrLf
 
-        mCrLf = mCrLf & "　■ ご利用規約 ■" & vbCrLf & vbCrLf
-        mCrLf = mCrLf & "　　・本プログラムは、設定推測のトレーニング・研究を行うためのものです。" & vbCrLf & vbCrLf
-        mCrLf = mCrLf & "　　・本プログラムは、実戦での設定推測を行うものではありません。" & vbCrLf & vbCrLf
-        mCrLf = mCrLf & "　　・本プログラムの利用について、作者はいかなる責任も負いません。" & vbCrLf & vbCrLf
-        TermsTextBox.Text = mCrLf
+        terms = terms & "　■ ご利用規約 ■" & vbCrLf & vbCrLf
+        terms = terms & "　　・本プログラムは、設定推測のトレーニング・研究を行うためのものです。" & vbCrLf & vbCrLf
+        terms = terms & "　　・本プログラムは、実戦での設定推測を行うものではありません。" & vbCrLf & vbCrLf
+        terms = terms & "　　・本プログラムの利用について、作者はいかなる責任も負いません。" & vbCrLf & vbCrLf
+        TermsTextBox.Text = terms
 
     End Sub
 
