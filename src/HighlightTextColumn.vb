@@ -10,7 +10,7 @@ Imports System
 Public Class HighlightTextColumn
     Inherits DataGridTextBoxColumn
 
-    Private btext As HorizontalAlignment = HorizontalAlignment.Left
+    Private _textAlignment As HorizontalAlignment = HorizontalAlignment.Left
     Public FormatPattern As String
     Public HighlightSelectedRow As Boolean = False
     Public CellText As String
@@ -18,10 +18,10 @@ Public Class HighlightTextColumn
 
     Public Property TextAlignment() As HorizontalAlignment
         Get
-            Return Me.btext
+            Return Me._textAlignment
         End Get
         Set(ByVal Value As HorizontalAlignment)
-            Me.btext = Value
+            Me._textAlignment = Value
         End Set
     End Property
 
