@@ -323,13 +323,13 @@ Public Class MainForm
                     Dim sql1 As String = "INSERT INTO DEME VALUES (" & AppState.PlayNo & ",'" & AppState.Engine.CurrentConfig & "','" & AppState.Engine.Title & "', " & _
                     AppState.GameNo & "," & AppState.GameNo - AppState.LastBonusGame & ",'" & role & "','" & bonus & "'," & payout & "," & AppState.Medals & ","
 
-                    sql1 = sql1 & AppState.Engine.RoleHits(0) & "," & AppState.Engine.RoleHits(1) & "," & AppState.Engine.RoleHits(2) & "," & AppState.Engine.RoleHits(3) & "," & AppState.BonusGameCount & ","
+                    sql1 = sql1 & AppState.Engine.RoleCounts(0) & "," & AppState.Engine.RoleCounts(1) & "," & AppState.Engine.RoleCounts(2) & "," & AppState.Engine.RoleCounts(3) & "," & AppState.BonusGameCount & ","
 
-                    sql1 = sql1 & AppState.Engine.BonusRoleHits(0) & "," & AppState.Engine.BonusRoleHits(1) & _
-                    "," & AppState.Engine.BonusRoleHits(2) & "," & AppState.Engine.BonusRoleHits(3) & ","
+                    sql1 = sql1 & AppState.Engine.FlagCounts(0) & "," & AppState.Engine.FlagCounts(1) & _
+                    "," & AppState.Engine.FlagCounts(2) & "," & AppState.Engine.FlagCounts(3) & ","
 
-                    sql1 = sql1 & AppState.Engine.PrizeHits(0) & "," & AppState.Engine.PrizeHits(1) & _
-                    "," & AppState.Engine.PrizeHits(2) & "," & AppState.Engine.PrizeHits(3) & ","
+                    sql1 = sql1 & AppState.Engine.BonusCounts(0) & "," & AppState.Engine.BonusCounts(1) & _
+                    "," & AppState.Engine.BonusCounts(2) & "," & AppState.Engine.BonusCounts(3) & ","
 
                     sql1 = sql1 + (setprib & "," & setPointb & "," & setZero & ")")
 
@@ -540,16 +540,16 @@ Public Class MainForm
             If dispFlag Then
                 GameNumberBox.Text = CStr(AppState.GameNo)
                 MedalBox.Text = CStr(AppState.Medals)
-                BigCountBox.Text = CStr(AppState.Engine.PrizeHits(0))
-                RegCountBox.Text = CStr(AppState.Engine.PrizeHits(1))
+                BigCountBox.Text = CStr(AppState.Engine.BonusCounts(0))
+                RegCountBox.Text = CStr(AppState.Engine.BonusCounts(1))
                 ' A zero count makes the division give infinity or NaN instead of throwing.
                 ' BlankInvalidRate blanks the text those format to.
-                BigRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.PrizeHits(0) * 1.0, "0.0"))
-                RegRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.PrizeHits(1) * 1.0, "0.0"))
-                GrapeCountBox.Text = CStr(AppState.Engine.RoleHits(1))
-                CherryCountBox.Text = CStr(AppState.Engine.RoleHits(2))
-                GrapeRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.RoleHits(1) * 1.0, "0.00"))
-                CherryRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.RoleHits(2) * 1.0, "0.00"))
+                BigRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.BonusCounts(0) * 1.0, "0.0"))
+                RegRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.BonusCounts(1) * 1.0, "0.0"))
+                GrapeCountBox.Text = CStr(AppState.Engine.RoleCounts(1))
+                CherryCountBox.Text = CStr(AppState.Engine.RoleCounts(2))
+                GrapeRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.RoleCounts(1) * 1.0, "0.00"))
+                CherryRateBox.Text = BlankInvalidRate(Format(AppState.GameNo * 1.0 / AppState.Engine.RoleCounts(2) * 1.0, "0.00"))
                 ' Payout rate in percent of medals bet. 1000 games at +150 medals gives (3000
                 ' + 150) * 100 / 3000 = 105.00.
                 RateTextBox.Text = Format((AppState.GameNo * 3.0 + AppState.Medals) * 100.0 / (AppState.GameNo * 3.0), "0.00")

@@ -122,7 +122,7 @@ Public Class SessionMonitor
                 ' At game 500 this gives 62.848, so the alert fires when the count is below 53.42.
                 grapeLimit = 0.1562 * AppState.GameNo - 15.252
 
-                grapeCount = AppState.Engine.RoleHits(AppState.Engine.RoleNames.IndexOf("B"))
+                grapeCount = AppState.Engine.RoleCounts(AppState.Engine.RoleNames.IndexOf("B"))
 
                 If grapeCount < grapeLimit * 0.85 Then
 
@@ -143,7 +143,7 @@ Public Class SessionMonitor
 
                 grapeLimit = 0.1562 * AppState.GameNo - 15.252
 
-                grapeCount = AppState.Engine.RoleHits(AppState.Engine.RoleNames.IndexOf("B"))
+                grapeCount = AppState.Engine.RoleCounts(AppState.Engine.RoleNames.IndexOf("B"))
 
                 If grapeCount < grapeLimit And HasHighRegRate() = False Then
 
@@ -166,7 +166,7 @@ Public Class SessionMonitor
                 ' 1400 is the first mark that can fire.
                 bonusLimit = 0.003 * AppState.GameNo - 4
 
-                bonusCount = AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("REG"))
+                bonusCount = AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("REG"))
 
                 If bonusCount < bonusLimit * 0.82 Then
 
@@ -188,7 +188,7 @@ Public Class SessionMonitor
                 ' This limit is positive only above about 709 games. At 800 it is 0.5843.
                 bonusLimit = 0.0064 * AppState.GameNo - 4.5357
 
-                bonusCount = AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("BIG")) + AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("REG"))
+                bonusCount = AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("BIG")) + AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("REG"))
 
                 If bonusCount < bonusLimit And HasHighRegRate() = False Then
 
@@ -209,7 +209,7 @@ Public Class SessionMonitor
 
                 bonusLimit = 0.0064 * AppState.GameNo - 4.5357
 
-                bonusCount = AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("BIG")) + AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("REG"))
+                bonusCount = AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("BIG")) + AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("REG"))
 
                 If bonusCount < bonusLimit Then
 
@@ -321,7 +321,7 @@ Public Class SessionMonitor
 
         regLimit = 0.003 * AppState.GameNo - 4
 
-        If AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("REG")) >= regLimit Then Return True Else Return False
+        If AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("REG")) >= regLimit Then Return True Else Return False
 
     End Function
 
@@ -400,11 +400,11 @@ Public Class SessionMonitor
             ' All lists below are rebuilt from the current counts on every call.
             _model._gameCount = AppState.GameNo
 
-            _model._bigCount = AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("BIG"))
-            _model._regCount = AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("REG"))
+            _model._bigCount = AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("BIG"))
+            _model._regCount = AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("REG"))
 
-            _model._bValue = AppState.Engine.RoleHits(AppState.Engine.RoleNames.IndexOf("B"))
-            _model._cValue = AppState.Engine.RoleHits(AppState.Engine.RoleNames.IndexOf("C"))
+            _model._bValue = AppState.Engine.RoleCounts(AppState.Engine.RoleNames.IndexOf("B"))
+            _model._cValue = AppState.Engine.RoleCounts(AppState.Engine.RoleNames.IndexOf("C"))
 
             _combinedProbabilities = _model.GetCombinedProbabilities()
             _bigProbabilities = _model.GetBigProbabilities()

@@ -20,12 +20,12 @@ Public Class SlotStatistics
     ''' </summary>
     Public Slots(6, 8, 65536) As String  '固定データ'"R", "10", ":", "BIG"
     ''' <summary>
-    ''' RoleHits and BonusRoleHits are indexed by position in RoleNames, and PrizeHits by
+    ''' RoleCounts and FlagCounts are indexed by position in RoleNames, and BonusCounts by
     ''' position in PrizeNames, so those lists must fit these arrays.
     ''' </summary>
-    Public PrizeHits(4) As Integer    '押し順分類別合算（ｽｲｶ・リプレイ・ベル）
-    Public RoleHits(6) As Integer    'BIG合計ステップ数に対する出現構成比率
-    Public BonusRoleHits(4) As Integer    'ｽｲｶ合計ステップ数に対する出現構成比率
+    Public BonusCounts(4) As Integer    '押し順分類別合算（ｽｲｶ・リプレイ・ベル）
+    Public RoleCounts(6) As Integer    'BIG合計ステップ数に対する出現構成比率
+    Public FlagCounts(4) As Integer    'ｽｲｶ合計ステップ数に対する出現構成比率
 
     '表示パラメータ
     Private _encodedText As String = "RCUTH1XUKJ\THHUEE"
@@ -68,9 +68,9 @@ Public Class SlotStatistics
     ''' Resets only the tallies; the table in Slots stays loaded.
     ''' </summary>
     Public Sub ClearCounts()
-        Array.Clear(RoleHits, 0, RoleHits.Length)
-        Array.Clear(PrizeHits, 0, PrizeHits.Length)
-        Array.Clear(BonusRoleHits, 0, BonusRoleHits.Length)
+        Array.Clear(RoleCounts, 0, RoleCounts.Length)
+        Array.Clear(BonusCounts, 0, BonusCounts.Length)
+        Array.Clear(FlagCounts, 0, FlagCounts.Length)
     End Sub
 
     ''' <summary>
@@ -105,17 +105,17 @@ Public Class SlotStatistics
 
                 '並び分布(時短中を除外）
                 If Not (PlayerName = "B") And Not (role = "X") Then
-                    ' For player "B", role hits go to BonusRoleHits instead and prize hits
+                    ' For player "B", role hits go to FlagCounts instead and prize hits
                     ' are not counted. "X" means no result in that part.
-                    RoleHits(RoleNames.IndexOf(role)) += 1
+                    RoleCounts(RoleNames.IndexOf(role)) += 1
                 End If
 
                 If Not (PlayerName = "B") And Not (prize = "X") Then
-                    PrizeHits(PrizeNames.IndexOf(prize)) += 1
+                    BonusCounts(PrizeNames.IndexOf(prize)) += 1
                 End If
 
                 If (PlayerName = "B") And Not (role = "X") Then
-                    BonusRoleHits(RoleNames.IndexOf(role)) += 1
+                    FlagCounts(RoleNames.IndexOf(role)) += 1
                 End If
 
             End If

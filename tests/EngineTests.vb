@@ -45,21 +45,21 @@ Public Class EngineTests
                 misses += 1
             End If
         Next
-        Assert.Equal(30000, engine.RoleHits.Sum() + engine.PrizeHits.Sum() + misses)
+        Assert.Equal(30000, engine.RoleCounts.Sum() + engine.BonusCounts.Sum() + misses)
         ' Grapes are drawn 10599 times in 65536: about 4852 in 30000 spins, give or take 63.
-        Assert.InRange(engine.RoleHits(engine.RoleNames.IndexOf("B")), 4852 - 320, 4852 + 320)
-        Assert.Equal(0, engine.BonusRoleHits.Sum())
+        Assert.InRange(engine.RoleCounts(engine.RoleNames.IndexOf("B")), 4852 - 320, 4852 + 320)
+        Assert.Equal(0, engine.FlagCounts.Sum())
 
-        Dim normal() As Integer = CType(engine.RoleHits.Clone(), Integer())
+        Dim normal() As Integer = CType(engine.RoleCounts.Clone(), Integer())
         engine.CurrentPlayer = "B"
         For spin As Integer = 1 To 1000
             engine.RecordSpin(spin, role, bonus, payout)
         Next
-        Assert.Equal(normal, engine.RoleHits)
-        Assert.InRange(engine.BonusRoleHits(engine.RoleNames.IndexOf("B")), 850, 980)
+        Assert.Equal(normal, engine.RoleCounts)
+        Assert.InRange(engine.FlagCounts(engine.RoleNames.IndexOf("B")), 850, 980)
 
         engine.ClearCounts()
-        Assert.Equal(0, engine.RoleHits.Sum() + engine.PrizeHits.Sum() + engine.BonusRoleHits.Sum())
+        Assert.Equal(0, engine.RoleCounts.Sum() + engine.BonusCounts.Sum() + engine.FlagCounts.Sum())
 
         ' A player the table does not hold is an error, not a repeat of the last spin.
         engine.CurrentPlayer = "Z"

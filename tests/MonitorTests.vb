@@ -21,9 +21,9 @@ Public Class MonitorTests
     ''' <summary>Sets the counts at game games, checks, and gives the reasons reported so far.</summary>
     Private Function Check(ByVal games As Integer, ByVal grape As Integer, ByVal big As Integer, ByVal reg As Integer) As String
         AppState.GameNo = games
-        AppState.Engine.RoleHits(AppState.Engine.RoleNames.IndexOf("B")) = grape
-        AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("BIG")) = big
-        AppState.Engine.PrizeHits(AppState.Engine.PrizeNames.IndexOf("REG")) = reg
+        AppState.Engine.RoleCounts(AppState.Engine.RoleNames.IndexOf("B")) = grape
+        AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("BIG")) = big
+        AppState.Engine.BonusCounts(AppState.Engine.PrizeNames.IndexOf("REG")) = reg
         _monitor.CheckAlerts()
         Return String.Join(",", _form._database.QueryTable("SELECT REASON FROM KAT WHERE PLAYER='K'").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
     End Function

@@ -10,16 +10,16 @@ Public Class SimulatorTests
             Dim engine As SlotStatistics = AppState.Engine
             Assert.Equal("4", engine.CurrentConfig)
             Assert.Equal("1000", form.GameNumberBox.Text)
-            Assert.Equal(CStr(engine.PrizeHits(0)), form.BigCountBox.Text)
-            Assert.Equal(CStr(engine.PrizeHits(1)), form.RegCountBox.Text)
-            Assert.Equal(CStr(engine.RoleHits(1)), form.GrapeCountBox.Text)
-            Assert.Equal(Format(1000 / engine.RoleHits(1), "0.00"), form.GrapeRateBox.Text)
+            Assert.Equal(CStr(engine.BonusCounts(0)), form.BigCountBox.Text)
+            Assert.Equal(CStr(engine.BonusCounts(1)), form.RegCountBox.Text)
+            Assert.Equal(CStr(engine.RoleCounts(1)), form.GrapeCountBox.Text)
+            Assert.Equal(Format(1000 / engine.RoleCounts(1), "0.00"), form.GrapeRateBox.Text)
             Assert.Equal(CStr(AppState.Medals), form.MedalBox.Text)
             Assert.Equal(AppState.Medals, AppState.MedalHistory(1000))
             Assert.Equal(CStr(CInt(AppState.Medals / 1000 * 8000)), form.MedalEstimateBox.Text)
             Assert.Equal(Format((3000 + AppState.Medals) * 100 / 3000, "0.00"), form.RateTextBox.Text)
             ' The bonus chart lists every bonus, and the setting probabilities add up to 100.
-            Assert.Equal(engine.PrizeHits(0) + engine.PrizeHits(1), AppState.BonusHistory.Count)
+            Assert.Equal(engine.BonusCounts(0) + engine.BonusCounts(1), AppState.BonusHistory.Count)
             Dim total As Double = 0
             For Each box As TextBox In New TextBox() {form.ProbC1Box, form.ProbC2Box, form.ProbC3Box, form.ProbC4Box, form.ProbC5Box, form.ProbC6Box}
                 total += CDbl(box.Text)
